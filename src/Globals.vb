@@ -3,6 +3,8 @@
 Partial Friend NotInheritable Class Globals
 
     Private Shared _factory As Global.Microsoft.Office.Tools.Factory
+    Private Shared _ThisAddIn As ThisAddIn
+    Private Shared _ThisRibbonCollection As ThisRibbonCollection
 
     Private Sub New()
     End Sub

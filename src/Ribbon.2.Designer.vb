@@ -31,7 +31,6 @@ Partial Class Ribbon
 
     'Required by the Component Designer
 
-    Private WithEvents tab1 As Microsoft.Office.Tools.Ribbon.RibbonTab
 
     'NOTE: The following procedure is required by the Component Designer
     'It can be modified using the Component Designer.  Do not modify it using the code editor.
@@ -57,21 +56,4 @@ Partial Class Ribbon
 
     End Sub
 
-End Class
-
-<System.Diagnostics.DebuggerNonUserCode()> _
-<System.CodeDom.Compiler.GeneratedCode("Microsoft.VisualStudio.Tools.Office.ProgrammingModel.dll", "14.0.0.0")> _
-Friend NotInheritable Class ThisRibbonCollection
-    Inherits Microsoft.Office.Tools.Ribbon.RibbonCollectionBase
-
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Friend ReadOnly Property Ribbon() As Ribbon
-        Get
-            Return Me.GetRibbon(Of Ribbon)()
-        End Get
-    End Property
-
-    Friend Sub New(ByVal factory As Microsoft.Office.Tools.Ribbon.RibbonFactory)
-        MyBase.New(factory)
-    End Sub
 End Class

@@ -267,6 +267,7 @@ Partial Class Ribbon
 
     End Sub
 
+    Private WithEvents tab1 As Microsoft.Office.Tools.Ribbon.RibbonTab
     Friend WithEvents Group1 As Microsoft.Office.Tools.Ribbon.RibbonGroup
     Friend WithEvents InsertAnswer As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents QRCode As Microsoft.Office.Tools.Ribbon.RibbonButton
@@ -286,4 +287,21 @@ Partial Class Ribbon
     Friend WithEvents UpVote As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents CommentBox As Microsoft.Office.Tools.Ribbon.RibbonButton
     Friend WithEvents btnStatus As Microsoft.Office.Tools.Ribbon.RibbonButton
+End Class
+
+<System.Diagnostics.DebuggerNonUserCode()> _
+<System.CodeDom.Compiler.GeneratedCode("Microsoft.VisualStudio.Tools.Office.ProgrammingModel.dll", "14.0.0.0")> _
+Friend NotInheritable Class ThisRibbonCollection
+    Inherits Microsoft.Office.Tools.Ribbon.RibbonCollectionBase
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Friend ReadOnly Property Ribbon() As Ribbon
+        Get
+            Return Me.GetRibbon(Of Ribbon)()
+        End Get
+    End Property
+
+    Friend Sub New(ByVal factory As Microsoft.Office.Tools.Ribbon.RibbonFactory)
+        MyBase.New(factory)
+    End Sub
 End Class

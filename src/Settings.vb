@@ -52,6 +52,8 @@ Partial Public Class Settings
     ''' <summary>
     ''' The ribbon is kept so a successful sign-in can switch it to polling.
     ''' </summary>
+    Private thisRibbon As Ribbon
+
     Public Sub New(theRibbon As Ribbon)
         Me.InitializeComponent()
         Me.txtUserName.Text = ThisAddIn.strUser

@@ -31,17 +31,21 @@ Partial Public NotInheritable Class ThisAddIn
     ''' thread-pool thread, not the thread PowerPoint raises its events on.
     ''' </summary>
     Dim _timer As New System.Timers.Timer(2000)
-    Public clsService As PelreVo.Service
-    Dim strPPTversion As String
+    Public Shared clsService As PelreVo.Service
+    Public Shared strPPTversion As String
     Dim shCounter As PowerPoint.Shape
     Dim shStatus As PowerPoint.Shape
     Dim shCloud As PowerPoint.Shape
     Dim shHolder As PowerPoint.Shape
     Dim shLiveComment As PowerPoint.Shape
-    Public strSubDomain As String
-    Public strUser As String
+    Public Shared strSubDomain As String
+    Public Shared strUser As String
+    Public Shared strPassword As String
+    Public Shared strQR As String
+    Public Const CURRENT_VERSION As String = "4.2 r002"
+    Public Const APP_TYPE As String = "COM"
     Public Shared iChoices As Integer
-    Public cComments As Boolean
+    Public Shared cComments As Boolean
     ''' <summary>
     ''' Consecutive failed count requests, reset on any success.
     ''' </summary>
@@ -53,6 +57,7 @@ Partial Public NotInheritable Class ThisAddIn
     Dim slide_timestamp As Long
     Public Shared installdir As String
     Public Shared CaptureDefault As Boolean
+    Public Shared lastError As String = ""
 
     Private Sub ThisAddIn_Startup() Handles Me.Startup
         strPPTversion = Application.Version
@@ -78,16 +83,15 @@ Partial Public NotInheritable Class ThisAddIn
             ' The key is created here if missing. RecordError opens it without creating it, so it
             ' depends on this step having run.
             If regkey Is Nothing Then regkey = My.Computer.Registry.CurrentUser.CreateSubKey("Software\Pelrevo")
-            ' A missing value reads as Nothing, which CBool turns into False. CaptureDefault is
-            ' read only inside this branch, so it stays False whenever the proxy flag is off.
+            ' A missing value reads as Nothing, which CBool turns into False.
             If CBool(regkey.GetValue("ppPxyEnabled")) Then
                 clsService.strPxyHost = CStr(regkey.GetValue("ppPxyHost"))
                 clsService.strPxyPort = CStr(regkey.GetValue("ppPxyPort"))
                 clsService.strPxyUser = CStr(regkey.GetValue("ppPxyUser"))
                 clsService.strPxyPass = CStr(regkey.GetValue("ppPxyPass"))
                 clsService.cPxyEnabled = CBool(regkey.GetValue("ppPxyEnabled"))
-                CaptureDefault = CBool(regkey.GetValue("ppCapture"))
             End If
+            CaptureDefault = CBool(regkey.GetValue("ppCapture"))
 
 
             Dim s As Assembly = Assembly.GetExecutingAssembly
@@ -1070,6 +1074,121 @@ Partial Public NotInheritable Class ThisAddIn
         regkey.SetValue("ppLastError", ex.Message & " - " & ex.StackTrace)
         regkey.Close()
     End Sub
+
+    Public Shared Function GetWebRequest(ByVal Url As String, ByVal params As String) As String
+        Try
+            params = "hash=" & HttpUtility.UrlEncode(Encrypt(params))
+            Dim oHttpWebRequest As HttpWebRequest = CType(WebRequest.Create(Url), HttpWebRequest)
+
+            oHttpWebRequest.Method = "POST"
+            oHttpWebRequest.ContentType = "application/x-www-form-urlencoded"
+
+            If clsService.cPxyEnabled Then
+                Dim Proxy As New WebProxy("http://" & clsService.strPxyHost & ":" & clsService.strPxyPort & "/", True)
+
+                If Trim(clsService.strPxyUser) <> "" Then
+                    Dim Credentials As New System.Net.NetworkCredential(clsService.strPxyUser, clsService.strPxyPass)
+                    Proxy.Credentials = Credentials
+                End If
+
+                oHttpWebRequest.Proxy = Proxy
+            End If
+
+            ' Convert string to byte
+            Dim data As Byte() = Encoding.UTF8.GetBytes(params)
+            ' Set the content length in the request headers
+            oHttpWebRequest.ContentLength = data.Length
+
+            ' Write data
+            Using newStream As Stream = oHttpWebRequest.GetRequestStream()
+                newStream.Write(data, 0, data.Length)
+            End Using
+
+            Dim oHttpWebResponse As WebResponse
+            Dim dataStream As Stream
+            Dim sRes As String
+            oHttpWebResponse = oHttpWebRequest.GetResponse()
+            dataStream = oHttpWebResponse.GetResponseStream()
+            Dim reader As New StreamReader(dataStream)
+            sRes = reader.ReadToEnd()
+            reader.Close()
+            dataStream.Close()
+            oHttpWebResponse.Close()
+            Return sRes
+        Catch ex As Exception
+            lastError = ex.Message
+            Return "-1"
+        End Try
+    End Function
+
+    Public Shared Function Encrypt(prm_text_to_encrypt As String)
+        Dim sEncryptionKey As String
+        sEncryptionKey = "YOUR-32-CHARACTER-ENCRYPTION-KEY"
+
+        Dim sPassPhrase As String
+        sPassPhrase = "YOUR-32-CHARACTER-INIT-VECTOR-IV"
+
+        Dim Enc As New RijndaelManaged()
+        Dim txt As String = prm_text_to_encrypt
+
+
+        Enc.Padding = PaddingMode.Zeros
+        Enc.Mode = CipherMode.CBC
+
+        'you can edit your key size as per your requirement
+        Enc.KeySize = 256
+
+        ' minimal block size is 128 bits
+        Enc.BlockSize = 256
+
+        Dim key As Byte() = ASCIIEncoding.ASCII.GetBytes(sEncryptionKey)
+        Dim vector As Byte() = ASCIIEncoding.ASCII.GetBytes(sPassPhrase)
+        Dim encryptor As ICryptoTransform = Enc.CreateEncryptor(key, vector)
+        Dim encryptedStream As New MemoryStream()
+        Dim csEncrypt As New CryptoStream(encryptedStream, encryptor, CryptoStreamMode.Write)
+        Dim plainBytes As Byte() = ASCIIEncoding.ASCII.GetBytes(txt)
+        csEncrypt.Write(plainBytes, 0, plainBytes.Length)
+        csEncrypt.FlushFinalBlock()
+        Dim encryptedBytes As Byte() = encryptedStream.ToArray()
+        Return Convert.ToBase64String(encryptedBytes)
+    End Function
+
+    Public Shared Function getText(ByVal Id As Integer)
+        Select Case Id
+            Case 0
+                Return "Incorrect username or password."
+            Case 1
+                Return "Unable to connect - please check your Internet connection or proxy settings."
+            Case 2
+                Return "Private Mode results are viewable in My Account"
+            Case 3
+                Return "You haven't started polling. If you wish to use PelreVo in this session please go back and click the 'Start Polling' button on the PelreVo menu."
+            Case 4
+                Return "Your settings have been saved."
+            Case 5
+                Return "You need an open presentation and a slide selected to insert a QR code."
+            Case 6
+                Return "Polling has already started."
+            Case 7
+                Return "Polling has already stopped."
+            Case 8
+                Return "Polling has now stopped."
+            Case 9
+                Return "You need a presentation open to insert a poll."
+            Case 10
+                Return "You need to be on an active slide to insert a poll."
+            Case 11
+                Return "No slide selected - please click on a slide and try again."
+            Case 12
+                Return "Only one poll per slide allowed. Please remove the current poll histogram from this slide and try again."
+            Case 13
+                Return "Polling has started. You can now start your presentation."
+            Case 14
+                Return "Server connection lost - please check settings."
+            Case Else
+                Return "Error."
+        End Select
+    End Function
 
 #Region "VSTO Designer generated code"
 

@@ -79,6 +79,8 @@ Public Class login
 #End Region
 
 
+    Private thisRibbon As Ribbon
+
     Public Sub New(ByVal theRibbon As Ribbon)
         InitializeComponent()
         txtUserName.Text = ThisAddIn.strSubDomain

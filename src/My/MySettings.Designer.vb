@@ -12,5 +12,16 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ''' <summary>
+        ''' The poll web service's address; Service sends every request here.
+        ''' </summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://addin.pelrevo.example/service/")> _
+        Public ReadOnly Property ServiceUrl() As String
+            Get
+                Return CType(Me("ServiceUrl"), String)
+            End Get
+        End Property
     End Class
 End Namespace
