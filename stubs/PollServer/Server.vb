@@ -45,15 +45,6 @@ Public Class Server
         listener.Prefixes.Add(Me.Prefix)
     End Sub
 
-    ''' <summary>A port on 127.0.0.1 that is free now.</summary>
-    Public Shared Function FreePort() As Integer
-        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        probe.Start()
-        Dim port = DirectCast(probe.LocalEndpoint, IPEndPoint).Port
-        probe.Stop()
-        Return port
-    End Function
-
     ''' <summary>One line per account: "u1: EMAIL, room SUBDOMAIN".</summary>
     Public Function Describe() As String
         Return String.Join(Environment.NewLine, rooms.Select(Function(r) r.UserId & ": " & r.Account.Email & ", room " & r.Account.Subdomain))
