@@ -72,11 +72,30 @@ Public Class RibbonTests
             Assert.Equal({"proxy.school.example", "3128", "ann", "pw"}, {svc.strPxyHost, svc.strPxyPort, svc.strPxyUser, svc.strPxyPass})
             Assert.True(svc.cPxyEnabled)
             Assert.True(ThisAddIn.CaptureDefault)
+
+            ' Capture by default does not depend on the proxy.
+            Using key = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Pelrevo", True)
+                key.SetValue("ppPxyEnabled", "False")
+            End Using
+            ThisAddIn.CaptureDefault = False
+            Host.Restart()
+            Assert.False(ThisAddIn.clsService.cPxyEnabled)
+            Assert.True(ThisAddIn.CaptureDefault)
         Finally
             My.Computer.Registry.CurrentUser.DeleteSubKeyTree("Software\Pelrevo", False)
             Host.Restart()
         End Try
         Assert.False(ThisAddIn.clsService.cPxyEnabled)
+    End Sub
+
+    <Fact>
+    Public Sub ShutdownClearsTheStoredUser()
+        SaveSetting("PelreVo", "Data", "User", "u1")
+        CType(Host.AddIn, Microsoft.VisualStudio.Tools.Applications.Runtime.IEntryPoint).OnShutdown()
+        Assert.Equal("", GetSetting("PelreVo", "Data", "User"))
+        ' Shutdown drops the add-in's timer; the tests go on with a loaded add-in.
+        GetType(ThisAddIn).GetField("_timer", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(Host.AddIn, New Timers.Timer(2000))
+        Host.Restart()
     End Sub
 
     <Fact>
