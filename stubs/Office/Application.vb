@@ -199,13 +199,6 @@ Namespace Microsoft.Office.Interop.PowerPoint
 
     Public Class AddIns
         Inherits Snapshot(Of AddIn)
-
-        ''' <summary>Stand-in only: the host lists an add-in as loaded.</summary>
-        Public Function Add(name As String) As AddIn
-            Dim a As New AddIn With {.Name = name}
-            SyncLock Application.Gate : Items.Add(a) : End SyncLock
-            Return a
-        End Function
     End Class
 
     Public Class Presentations
@@ -230,13 +223,6 @@ Namespace Microsoft.Office.Interop.PowerPoint
             End SyncLock
             Return p
         End Function
-
-        Friend Sub Remove(p As Presentation)
-            SyncLock Application.Gate
-                Items.Remove(p)
-                If Application.CurrentWindow Is p.Window Then Application.CurrentWindow = If(Items.Count > 0, Items(Items.Count - 1).Window, Nothing)
-            End SyncLock
-        End Sub
 
         Default Public ReadOnly Property Item(Index As Integer) As Presentation
             Get
@@ -270,12 +256,6 @@ Namespace Microsoft.Office.Interop.PowerPoint
                 Return w
             End Get
         End Property
-
-        ''' <summary>Ends its show if one runs and removes the presentation.</summary>
-        Public Sub Close()
-            ShowWindow?.View.Exit()
-            Application.AllPresentations.Remove(Me)
-        End Sub
     End Class
 
     Public Class PageSetup

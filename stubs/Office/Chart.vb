@@ -15,11 +15,9 @@ Namespace Microsoft.Office.Interop.PowerPoint
         Private ReadOnly _group As New ChartGroup()
 
         Friend Sub New(type As XlChartType)
-            ChartType = type
             ChartData = New ChartData(type)
         End Sub
 
-        Public Property ChartType As XlChartType
         Public Property HasTitle As Boolean = True
         Public Property HasLegend As Boolean = True
         Public ReadOnly Property ChartData As ChartData
@@ -68,10 +66,6 @@ Namespace Microsoft.Office.Interop.PowerPoint
 
         ''' <summary>The data workbook (as Object, as PowerPoint gives it); Sheets(1) holds the values.</summary>
         Public ReadOnly Property Workbook As Object
-
-        ''' <summary>The workbook is always open here.</summary>
-        Public Sub Activate()
-        End Sub
     End Class
 
     ''' <summary>The chart's data workbook: one sheet.</summary>
