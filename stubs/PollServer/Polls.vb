@@ -53,9 +53,9 @@ End Class
 
 ''' <summary>A poll and its answers: letters for a chart or Classic poll, texts for the others.</summary>
 Friend Class Poll
-    Public Kind, Timestamp, Slide As String ' Kind is the polltype: "WordCloud", "Up Vote", or a chart
+    Public Kind As String ' Kind is the polltype: "WordCloud", "Up Vote", or a chart
     Public Choices As Integer
-    Public Multichoice, Capture As Boolean
+    Public Multichoice As Boolean
     Private ReadOnly answers As New List(Of String)
 
     ''' <summary>The number of answers the audience gave.</summary>

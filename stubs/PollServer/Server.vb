@@ -21,7 +21,6 @@ Public Class Server
     Private ReadOnly latest As String
 
     Public ReadOnly Property Prefix As String   ' "http://127.0.0.1:PORT/"
-    Public ReadOnly Property Port As Integer
     Public ReadOnly Property CaptureFolder As String
     ''' <summary>When set, gets one line per request handled.</summary>
     Public Property Log As Action(Of String)
@@ -35,8 +34,7 @@ Public Class Server
         If address.Scheme <> "http" OrElse address.Host <> "127.0.0.1" Then
             Throw New ArgumentException("The poll service stand-in listens on http://127.0.0.1:PORT/ only.")
         End If
-        Port = address.Port
-        Me.Prefix = "http://127.0.0.1:" & Port & "/"
+        Me.Prefix = "http://127.0.0.1:" & address.Port & "/"
         For Each account In accounts
             rooms.Add(New Room(account, "u" & (rooms.Count + 1)))
         Next
@@ -158,8 +156,7 @@ Public Class Server
                 If kind <> "WordCloud" AndAlso kind <> "Up Vote" AndAlso Not (Integer.TryParse(q("choices"), choices) AndAlso choices >= 1 AndAlso choices <= 26) Then
                     Throw New Refused(400, "A poll has from 1 to 26 choices.")
                 End If
-                room.Current = New Poll With {.Kind = kind, .Choices = choices, .Multichoice = IsTrue(q("multichoice")),
-                    .Timestamp = timestamp, .Slide = q("slidenumber"), .Capture = IsTrue(q("capture"))}
+                room.Current = New Poll With {.Kind = kind, .Choices = choices, .Multichoice = IsTrue(q("multichoice"))}
                 room.Polls(timestamp) = room.Current
                 Return room.Current.Count().ToString()
             Case "count_responses"
