@@ -64,6 +64,8 @@ Public Class ShowTests
             Threading.Thread.Sleep(200)
         Loop
         Assert.Equal("3", Text(wn, "counter"))
+        ' Lets the tick that set the counter finish writing the status box.
+        Threading.Thread.Sleep(300)
 
         wn.View.Next()
         Dim ws As Worksheet = chart.Chart.ChartData.Workbook.Sheets(1)
@@ -152,6 +154,7 @@ Public Class ShowTests
         ThisAddIn.iChoices = 2
         Dim wn = ShowPoll(Sub() ThisAddIn.InsertPoll("Bar Chart", False, False))
         CType(Host.Field("_timer"), System.Timers.Timer).Enabled = False
+        Threading.Thread.Sleep(300) ' a tick already running ends first
         Host.Server.Stop()
         Try
             For i As Integer = 1 To 4
