@@ -51,6 +51,8 @@ Module Program
             Catch ex As Exception
                 Console.WriteLine("Error: " & ex.Message)
             End Try
+            ' Handle the pending window messages (paint, hide), as PowerPoint's message loop would.
+            System.Windows.Forms.Application.DoEvents()
         Loop
 
         addIn.OnShutdown()
