@@ -23,7 +23,7 @@ Partial Public Class Settings
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
-        ' -999 and -998 show the same message. Any reply other than the listed codes is treated as
+        ' -999 and -998 show the same message. Any other reply that holds a '#' is treated as
         ' success.
         Select Case strResponse
             Case "-999"
@@ -38,6 +38,10 @@ Partial Public Class Settings
                 ' A success reply has the form subdomain#token, and only the first two parts are
                 ' read.
                 varSplitResponse = Split(strResponse, "#") ' split response in subdomain and QR token
+                If UBound(varSplitResponse) < 1 Then
+                    MsgBox("Unknown response: " & strResponse, vbCritical + vbOKOnly, "PelreVo")
+                    Exit Sub
+                End If
                 ThisAddIn.strSubDomain = varSplitResponse(0)
                 ThisAddIn.strQR = varSplitResponse(1)
 

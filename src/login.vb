@@ -30,9 +30,13 @@ Public Class login
 
         Cursor.Current = Cursors.Default
 
-        ' The reply must contain at least one "#", or index 1 throws. "abc#xyz" gives subdomain
-        ' "abc" and "xyz" as both QR and user.
+        ' A reply without a "#" is shown as unknown. "abc#xyz" gives subdomain "abc" and "xyz" as
+        ' both QR and user.
         Dim arrInitResponse() As String = Split(ThisAddIn.clsService.Data, "#")
+        If UBound(arrInitResponse) < 1 Then
+            MsgBox("Unknown response: " & ThisAddIn.clsService.Data, MsgBoxStyle.Critical, "PelreVo")
+            Return
+        End If
         ThisAddIn.strSubDomain = arrInitResponse(0)
         ThisAddIn.strQR = arrInitResponse(1)
         ' The typed user name is replaced by the server's value, which is what gets saved and sent

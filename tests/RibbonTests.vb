@@ -143,6 +143,62 @@ Public Class RibbonTests
         End Try
     End Sub
 
+    ''' <summary>Sends the old sign-in screen's requests to Target while one is set.</summary>
+    Private Class OldSignInAddress
+        Implements Net.IWebRequestCreate
+        Public Shared Target As String
+
+        Public Function Create(ByVal uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+            Return If(Target Is Nothing, Net.WebRequest.CreateDefault(uri), Net.WebRequest.Create(Target))
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub SignInRepliesWithoutASeparatorAreShownAsUnknown()
+        If ThisAddIn.SessionOpen Then Host.SignOut()
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim address As String = "http://127.0.0.1:" & CType(probe.LocalEndpoint, Net.IPEndPoint).Port & "/"
+        probe.Stop()
+        Using service As New Net.HttpListener
+            ' A service that answers every request with an empty reply.
+            service.Prefixes.Add(address)
+            service.Start()
+            Threading.Tasks.Task.Run(
+                Sub()
+                    Do
+                        Try
+                            service.GetContext().Response.Close()
+                        Catch ex As Exception
+                            Exit Do
+                        End Try
+                    Loop
+                End Sub)
+            PelreVo.My.MySettings.Default("ServiceUrl") = address
+            OldSignInAddress.Target = address
+            Net.WebRequest.RegisterPrefix("https://addin.audience-vote.example/", New OldSignInAddress)
+            ' The dialog is closed after its click, whatever the click shows.
+            Dim thenClose = Function(answer As Action(Of Form)) Sub(f As Form)
+                                                                    answer(f)
+                                                                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                                                                End Sub
+            Try
+                Assert.Equal({"login", "PelreVo: Unknown response: "},
+                             Host.Answering(Sub() Host.Ribbon.StartPolling.PerformClick(), thenClose(Host.Login(Host.Password)), Host.CloseAll))
+                Assert.Equal({"Settings", "PelreVo: Unknown response: "},
+                             Host.Answering(Sub() Call New Settings(Host.Ribbon).ShowDialog(), thenClose(Host.Dialog(Of Settings)(
+                                Sub(d)
+                                    d.txtUserName.Text = Host.User
+                                    d.txtPassword.Text = Host.Password
+                                End Sub, "Setup")), Host.CloseAll))
+            Finally
+                PelreVo.My.MySettings.Default("ServiceUrl") = Host.Address
+                OldSignInAddress.Target = Nothing
+            End Try
+        End Using
+        Assert.False(ThisAddIn.SessionOpen)
+    End Sub
+
     <Fact>
     Public Sub QRCodeSignsInFirstThenInsertsTheCodeAndTheAddress()
         If ThisAddIn.SessionOpen Then Host.SignOut()
