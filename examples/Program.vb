@@ -141,6 +141,7 @@ Module Program
         If shp.PictureSource IsNot Nothing Then Console.WriteLine(indent & "  picture " & shp.PictureSource)
         If shp.HasChart = MsoTriState.msoTrue Then
             Dim cells As New List(Of String)
+            shp.Chart.ChartData.Activate()
             For Each cell In shp.Chart.ChartData.Workbook.Sheets(1).UsedCells()
                 cells.Add(cell.Key & "=" & CStr(cell.Value))
             Next

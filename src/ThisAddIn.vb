@@ -31,6 +31,11 @@ Partial Public NotInheritable Class ThisAddIn
     ''' thread-pool thread, not the thread PowerPoint raises its events on.
     ''' </summary>
     Dim _timer As New System.Timers.Timer(2000)
+    ''' <summary>
+    ''' Held by a tick and by the show's slide, build and end events, so that they never run at
+    ''' once on the shapes and on the service's reply.
+    ''' </summary>
+    Dim pollLock As New Object
     Public Shared clsService As PelreVo.Service
     Public Shared strPPTversion As String
     Dim shCounter As PowerPoint.Shape
@@ -109,6 +114,7 @@ Partial Public NotInheritable Class ThisAddIn
     End Sub
 
     Private Sub ThisAddIn_Shutdown() Handles Me.Shutdown
+        _timer.Dispose()
         _timer = Nothing
         SaveSetting("PelreVo", "Data", "User", String.Empty) 'resets the user on shutdown
     End Sub
@@ -119,31 +125,35 @@ Partial Public NotInheritable Class ThisAddIn
     End Sub
 
     Private Sub Application_SlideShowEnd(ByVal Pres As PowerPoint.Presentation) Handles Application.SlideShowEnd
-        _timer.Enabled = False
-        If GetCaptureOnClick And SessionOpen Then GetCaptureOnClick = False
-        'if the session is still open stop it
-        If SessionOpen Then clsService.GetWebRequest("fn=stop_session&userid=" & strUser, 10000)
+        SyncLock pollLock
+            _timer.Enabled = False
+            If GetCaptureOnClick And SessionOpen Then GetCaptureOnClick = False
+            'if the session is still open stop it
+            If SessionOpen Then clsService.GetWebRequest("fn=stop_session&userid=" & strUser, 10000)
+        End SyncLock
     End Sub
 
     Private Sub Application_SlideShowNextBuild(ByVal Wn As PowerPoint.SlideShowWindow) Handles Application.SlideShowNextBuild
         Try
-            ' Runs on the build after the results were drawn, and only when GetResponses armed it
-            ' because Capture was set. The whole desktop is captured, then the show moves past the
-            ' click that was stepped back.
-            If GetCaptureOnClick And SessionOpen Then
-                GetCaptureOnClick = False
-                getScreenshot(User32.GetDesktopWindow())
-                Wn.View.Next()
-            End If
+            SyncLock pollLock
+                ' Runs on the build after the results were drawn, and only when GetResponses armed it
+                ' because Capture was set. The whole desktop is captured, then the show moves past the
+                ' click that was stepped back.
+                If GetCaptureOnClick And SessionOpen Then
+                    GetCaptureOnClick = False
+                    getScreenshot(User32.GetDesktopWindow())
+                    Wn.View.Next()
+                End If
 
-            'if the counter has been clicked then fetch the results
-            If GetResultsOnClick And SessionOpen Then
-                GetResultsOnClick = False
-                GetResponses()
-                ' Steps back one click so the presenter's next click raises another build. That
-                ' build sees GetCaptureOnClick, which GetResponses sets, and takes the screenshot.
-                If Capture Then Wn.View.GotoClick(Wn.View.GetClickIndex - 1)
-            End If
+                'if the counter has been clicked then fetch the results
+                If GetResultsOnClick And SessionOpen Then
+                    GetResultsOnClick = False
+                    GetResponses()
+                    ' Steps back one click so the presenter's next click raises another build. That
+                    ' build sees GetCaptureOnClick, which GetResponses sets, and takes the screenshot.
+                    If Capture Then Wn.View.GotoClick(Wn.View.GetClickIndex - 1)
+                End If
+            End SyncLock
         Catch ex As Exception
             RecordError(ex)
         End Try
@@ -170,8 +180,10 @@ Partial Public NotInheritable Class ThisAddIn
 
     Private Sub Application_SlideShowNextSlide(ByVal Wn As PowerPoint.SlideShowWindow) Handles Application.SlideShowNextSlide
         'set up the next slide in the show
-        GetResultsOnClick = False
-        ProcessSlide(Wn)
+        SyncLock pollLock
+            GetResultsOnClick = False
+            ProcessSlide(Wn)
+        End SyncLock
     End Sub
 
     Private Sub Application_AfterShapeSizeChange(ByVal Shp As Microsoft.Office.Interop.PowerPoint.Shape) Handles Application.AfterShapeSizeChange
@@ -222,11 +234,11 @@ Partial Public NotInheritable Class ThisAddIn
             ' PowerPoint runs as a single instance, so New attaches to the running application.
             Dim pptapp As Microsoft.Office.Interop.PowerPoint.Application = New Microsoft.Office.Interop.PowerPoint.Application
             Dim blnComADD As Boolean = False
-            ' The first add-in named "pelrevo" only sets the flag; a second one with that name
+            ' AddIns lists the macro add-ins only, so one named "pelrevo" beside this COM add-in
             ' raises the warning.
             For Each loadedAddIn As PowerPoint.AddIn In pptapp.AddIns
                 If loadedAddIn.Name.ToLower = "pelrevo" Then
-                    If blnComADD Then MsgBox("WARNING! You appear to have both the COM and Macro PelreVo Add-Ins enabled and this will prevent polling results from being displayed.  Please disable one of these Add-Ins before polling.  To disable go to File > Options > Add-Ins.", MsgBoxStyle.Information, "PelreVo")
+                    MsgBox("WARNING! You appear to have both the COM and Macro PelreVo Add-Ins enabled and this will prevent polling results from being displayed.  Please disable one of these Add-Ins before polling.  To disable go to File > Options > Add-Ins.", MsgBoxStyle.Information, "PelreVo")
                     blnComADD = True 'this is the macro addin
                 End If
             Next
@@ -249,7 +261,7 @@ Partial Public NotInheritable Class ThisAddIn
         Dim shHolder As PowerPoint.Shape
         Dim sMyName As String
         Try
-            For Each s In sl.Shapes
+            For Each s In sl.Shapes.Cast(Of PowerPoint.Shape).ToList()
                 If s.Name = "pp_chart" Then shCloud = s
                 If s.Name = "pelrevo" Then
                     ' A non-numeric value makes CInt throw, which skips the rest of this reset
@@ -269,7 +281,8 @@ Partial Public NotInheritable Class ThisAddIn
                         ' yet.
                         If s.AlternativeText <> "" Then s.TextFrame.TextRange.Font.Color.RGB = CInt(s.AlternativeText)
                         s.TextFrame.TextRange.Text = "[Live Comment]"
-                    ' Deleted because GetResponses draws these shapes anew for every result.
+                    ' Deleted because GetResponses draws these shapes anew for every result. The loop
+                    ' walks a copy of the list, so a word next to a deleted one is not skipped.
                     Case "PP_CLOUD", "PP_UPVOTE"
                         'for the moment, just delete the cloud and restack the holder
                         s.Delete()
@@ -305,6 +318,8 @@ Partial Public NotInheritable Class ThisAddIn
 
             If shCloud IsNot Nothing Then
                 Dim cd As ChartData = shCloud.Chart.ChartData
+                ' The data workbook was quit after the last edit, so it is opened again first.
+                cd.Activate()
                 ' Writes one row per choice below the header row. With iChoices = 4, A2:A5 become
                 ' "A" to "D" and B2:B5 get val.
                 For i As Integer = 1 To iChoices
@@ -446,7 +461,8 @@ Partial Public NotInheritable Class ThisAddIn
         End Try
     End Sub
     Public Sub CheckResponses()
-
+        ' A tick that finds the lock taken by another tick or by the show is skipped.
+        If Not Threading.Monitor.TryEnter(pollLock) Then Exit Sub
         Try
 
             'called by a timeer
@@ -473,6 +489,8 @@ Partial Public NotInheritable Class ThisAddIn
             If shLiveComment IsNot Nothing Then showLiveComment()
         Catch ex As Exception
             RecordError(ex)
+        Finally
+            Threading.Monitor.Exit(pollLock)
         End Try
     End Sub
     Private Sub StartCountResponses(ByVal bZeroise As Boolean)
@@ -567,7 +585,8 @@ Partial Public NotInheritable Class ThisAddIn
             If shStatus IsNot Nothing Then shStatus.TextFrame.TextRange.Text = "Getting Results..."
 
             Dim sResponses As String
-            Dim dCount As Double = 0
+            ' Stays -1 when no results could be had.
+            Dim dCount As Double = -1
             Dim sl As Slide = Application.ActivePresentation.SlideShowWindow.View.Slide
             Select Case PollType
                 Case "WordCloud"
@@ -604,7 +623,7 @@ Partial Public NotInheritable Class ThisAddIn
                         If dCount > 0 Then
 
                             Dim iStartX As Integer = Application.ActivePresentation.PageSetup.SlideWidth - 225
-                            Dim iStartY As Integer = Application.ActivePresentation.PageSetup.SlideWidth - 25 - lngVMargin
+                            Dim iStartY As Integer = Application.ActivePresentation.PageSetup.SlideHeight - 25 - lngVMargin
                             Dim lngWidth As Integer = 300 - lngVMargin * 2
                             Dim lngHeight As Integer = 300 - lngVMargin * 2
                             If shHolder IsNot Nothing Then
@@ -680,17 +699,21 @@ Partial Public NotInheritable Class ThisAddIn
                                 End If
                             Next
 
-                            'recalculate the height to allow for fewer than 5 rows which don't yet exist
-                            lngHeight = shHolder.Height
-                            If UBound(aRes) = 1 Then lngHeight = shHolder.Height / 2
+                            If shHolder IsNot Nothing Then
+                                'recalculate the height to allow for fewer than 5 rows which don't yet exist
+                                lngHeight = shHolder.Height
+                                If UBound(aRes) = 1 Then lngHeight = shHolder.Height / 2
+                            End If
                             ' Grouped so the whole list is scaled into the holder in one step,
                             ' below the top margin. This overrides the positions used above.
                             Dim shRange As Shape = sl.Shapes.Range(aList.ToArray).Group
                             shRange.Name = "pp_upvote"
-                            shRange.Top = shHolder.Top + lngVMargin
-                            shRange.Left = shHolder.Left
-                            shRange.Width = shHolder.Width
-                            shRange.Height = lngHeight - lngVMargin * 2
+                            If shHolder IsNot Nothing Then
+                                shRange.Top = shHolder.Top + lngVMargin
+                                shRange.Left = shHolder.Left
+                                shRange.Width = shHolder.Width
+                                shRange.Height = lngHeight - lngVMargin * 2
+                            End If
 
                         End If
                         If shHolder IsNot Nothing Then shHolder.Visible = MsoTriState.msoFalse
@@ -706,6 +729,7 @@ Partial Public NotInheritable Class ThisAddIn
                             If UCase(s.Name) = "PP_CHART" Then
                                 If UBound(data) >= 0 Then
                                     Dim cd As ChartData = s.Chart.ChartData
+                                    cd.Activate()
                                     Dim aVal() As String
                                     For j As Integer = 0 To UBound(data) - 1
                                         aVal = Split(data(j), ":")
@@ -736,14 +760,14 @@ Partial Public NotInheritable Class ThisAddIn
                 If dCount.ToString.Length > 3 Then shCounter.TextFrame.TextRange.Font.Size = "12"
                 If dCount.ToString.Length >= 5 Then shCounter.TextFrame.TextRange.Font.Size = "10"
                 shCounter.TextFrame.TextRange.Text = dCount.ToString
-            ElseIf shCounter IsNot Nothing Then
+            ElseIf shCounter IsNot Nothing And shStatus IsNot Nothing Then
                 shStatus.TextFrame.TextRange.Text = "Connection Lost - please check your settings"
             End If
 
             ' Arms the screenshot for the next build, handled in SlideShowNextBuild.
             If Capture Then GetCaptureOnClick = True
 
-            If shStatus IsNot Nothing Then shStatus.TextFrame.TextRange.Text = ""
+            If shStatus IsNot Nothing And dCount >= 0 Then shStatus.TextFrame.TextRange.Text = ""
 
         Catch ex As Exception
             RecordError(ex)
@@ -814,9 +838,9 @@ Partial Public NotInheritable Class ThisAddIn
             Next
 
 
-            For Each shp As Microsoft.Office.Interop.PowerPoint.Shape In pptapp.ActiveWindow.Selection.SlideRange.Shapes
+            For Each shp As Microsoft.Office.Interop.PowerPoint.Shape In pptapp.ActiveWindow.Selection.SlideRange.Shapes.Cast(Of PowerPoint.Shape).ToList()
                 ' Leftover poll shapes are removed so the new poll's shape names stay unique on
-                ' the slide.
+                ' the slide. A copy of the list is walked, so no shape after a deleted one is skipped.
                 If UCase(shp.Name) = "PELREVO" Or UCase(shp.Name) = "PP_STATUS" Or UCase(shp.Name) = "PP_CHART" Or UCase(shp.Name) = "PP_HOLDER" Or UCase(shp.Name) = "PP_CLOUD" Or UCase(shp.Name) = "PP_UPVOTE" Then shp.Delete()
             Next
             Dim bBorderShp As Boolean = False
@@ -1015,6 +1039,7 @@ Partial Public NotInheritable Class ThisAddIn
             shStatus.TextFrame.TextRange.Text = ""
             shStatus.TextFrame.WordWrap = 0
             shStatus.TextFrame.TextRange.ParagraphFormat.Alignment = 3 'align right
+            Return True
 
         Catch ex As Exception
             RecordError(ex)
@@ -1057,6 +1082,7 @@ Partial Public NotInheritable Class ThisAddIn
             shCT.TextFrame.TextRange.Font.Color.RGB = RGB(100, 100, 100)
             shCT.TextFrame.TextRange.ParagraphFormat.Alignment = 2 'align centre
             shCT.TextFrame.TextRange.Text = "[Live Comment]"
+            Return True
         Catch ex As Exception
             RecordError(ex)
             MsgBox("You need to be on an active slide to insert a poll.", vbCritical, "Pelrevo Error")

@@ -136,7 +136,8 @@ Public Class legacy 'This module is no longer in use after I rolled my own AutoF
 		dResults = New Dictionary(Of String, String)
 		' Expects letter:votes pairs joined by "#", with the total last, e.g. "A:3#B:9#12".
 		aResults = Split(result, "#")
-		If UBound(aResults) = -1 Then
+		' Split gives one empty part for an empty result, so the result itself is tested.
+		If result = "" Then
 			ShowResults = -1
 			Exit Function
 		End If

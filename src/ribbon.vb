@@ -108,6 +108,8 @@ Partial Public Class Ribbon
             System.Windows.Forms.Cursor.Current = Cursors.Default
         Catch ex As Exception
             ThisAddIn.RecordError(ex)
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            MsgBox(ThisAddIn.getText(5), MsgBoxStyle.Critical, "Pelrevo Error")
         End Try
 
     End Sub
@@ -181,13 +183,13 @@ Partial Public Class Ribbon
                 prog.UpdateProgress(CInt(ilng_CurrentSlide / ilng_TotalSlides * 100))
                 ilng_CurrentSlide += 1
             Next
-            ' The progress window is hidden on both the success and error paths, so it never stays
+            ' The progress window is closed on both the success and error paths, so it never stays
             ' on screen.
-            prog.Hide()
+            prog.Close()
         Catch ex As Exception
             ThisAddIn.RecordError(ex)
             MsgBox("You need to be on an active presentation in order to reset polls.", MsgBoxStyle.Critical, "Pelrevo Error")
-            prog.Hide()
+            prog.Close()
         End Try
 
 

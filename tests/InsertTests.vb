@@ -10,7 +10,9 @@ Public Class InsertTests
         Host.Load()
     End Sub
 
+    ''' <summary>The chart's data sheet, its workbook opened as a presenter's edit opens it.</summary>
     Private Shared Function Sheet(ByVal chart As Shape) As Worksheet
+        chart.Chart.ChartData.Activate()
         Return chart.Chart.ChartData.Workbook.Sheets(1)
     End Function
 
@@ -49,7 +51,7 @@ Public Class InsertTests
     Public Sub PieChartKeepsOneRowPerChoiceAndNoQuestionLabel()
         Host.NewPresentation()
         ThisAddIn.iChoices = 2
-        ThisAddIn.InsertPoll("Pie Chart", True, False)
+        Assert.True(ThisAddIn.InsertPoll("Pie Chart", True, False))
 
         Dim sl As Slide = Selected()
         Dim ws As Worksheet = Sheet(Host.Named(sl, "pp_chart"))
@@ -116,8 +118,10 @@ Public Class InsertTests
         Assert.Equal("[Live Comment]", box.TextFrame.TextRange.Text)
         Assert.Equal({25.0F, 220.0F, 910.0F}, {box.Left, box.Top, box.Width})
 
-        Dim seen = Host.Answering(Sub() ThisAddIn.InsertLiveComment())
+        Dim seen = Host.Answering(Sub() Assert.False(ThisAddIn.InsertLiveComment()))
         Assert.Contains("You already have a live comment box on this slide.", seen.Single())
+        Host.App.ActiveWindow.View.GotoSlide(2)
+        Assert.True(ThisAddIn.InsertLiveComment())
     End Sub
 
     <Fact>
@@ -128,7 +132,7 @@ Public Class InsertTests
     End Sub
 
     <Fact>
-    Public Sub ResetPollsPutsEverySlideBackWhileShowingProgress()
+    Public Sub ResetPollsPutsEverySlideBackAndClosesTheProgressWindow()
         Dim pres As Presentation = Host.NewPresentation(2)
         ThisAddIn.iChoices = 3
         ThisAddIn.InsertPoll("Pie Chart", False, False)
@@ -138,6 +142,7 @@ Public Class InsertTests
         ' Results as a show leaves them.
         Dim chart As Shape = Host.Named(pres.Slides(1), "pp_chart")
         Sheet(chart).Range("B2").Value = 5
+        chart.Chart.ChartData.Workbook.Application.Quit()
         chart.Chart.ChartGroups(1).FullCategoryCollection(2).IsFiltered = True
         Host.Named(pres.Slides(1), "counter").TextFrame.TextRange.Text = "7"
         legacy.ShowResults(pres.Slides(2), "A:1#B:3#C:0#4")
@@ -159,9 +164,7 @@ Public Class InsertTests
         Assert.Equal(RGB(100, 100, 100), box.TextFrame.TextRange.Font.Color.RGB)
         Assert.Null(Host.Named(pres.Slides(2), "pp_cloud"))
         Assert.Null(Host.Named(pres.Slides(2), "pp_upvote"))
-        Dim prog As Progress = System.Windows.Forms.Application.OpenForms.OfType(Of Progress).Last()
-        Assert.Equal(100, prog.ProgressBar1.Value)
-        Assert.False(prog.Visible)
+        Assert.Empty(System.Windows.Forms.Application.OpenForms.OfType(Of Progress))
     End Sub
 
     <Fact>

@@ -68,6 +68,7 @@ Public Class ShowTests
         Threading.Thread.Sleep(300)
 
         wn.View.Next()
+        chart.Chart.ChartData.Activate()
         Dim ws As Worksheet = chart.Chart.ChartData.Workbook.Sheets(1)
         Assert.Equal({2, 0, 1}, {ws.CellValue(2, 2), ws.CellValue(3, 2), ws.CellValue(4, 2)})
         Assert.Equal({False, True, False}, Enumerable.Range(1, 3).Select(Function(i) chart.Chart.ChartGroups(1).FullCategoryCollection(i).IsFiltered))
@@ -95,6 +96,8 @@ Public Class ShowTests
         Assert.Equal("67%" & vbCrLf & "(2)", Text(wn, "answerB"))
         Assert.Equal("", Text(wn, "answerC"))
         Assert.Equal("3", Text(wn, "counter"))
+        ' No results at all leave the bars as they are.
+        Assert.Equal(-1.0, legacy.ShowResults(sl, ""))
         EndShow(wn)
     End Sub
 
@@ -150,7 +153,7 @@ Public Class ShowTests
     End Sub
 
     <Fact>
-    Public Sub LostServiceIsShownOnTheStatusBoxAfterFiveFailedCounts()
+    Public Sub LostServiceIsShownOnTheStatusBoxAfterFiveFailedCountsAndAtTheResults()
         ThisAddIn.iChoices = 2
         Dim wn = ShowPoll(Sub() ThisAddIn.InsertPoll("Bar Chart", False, False))
         CType(Host.Field("_timer"), System.Timers.Timer).Enabled = False
@@ -163,11 +166,40 @@ Public Class ShowTests
             Assert.Equal("vote at ann.pollhost.example", Text(wn, "pp_status"))
             Host.AddIn.CheckResponses()
             Assert.Equal("Unable to connect - please check your Internet connection or proxy settings.", Text(wn, "pp_status"))
+            wn.View.Next()
+            Assert.Equal("Connection Lost - please check your settings", Text(wn, "pp_status"))
         Finally
             Host.StartServer()
         End Try
         wn.View.Exit()
         ThisAddIn.SessionOpen = False
+    End Sub
+
+    <Fact>
+    Public Sub ACountUnderwayEndsBeforeTheResultsAreDrawn()
+        ThisAddIn.iChoices = 2
+        Dim wn = ShowPoll(Sub() ThisAddIn.InsertPoll("Bar Chart", False, False), "A")
+        CType(Host.Field("_timer"), System.Timers.Timer).Enabled = False
+        Threading.Thread.Sleep(300) ' a tick already running ends first
+        ' The service answers a count only half a second after the tile was clicked.
+        Dim counting As New Threading.ManualResetEventSlim, clicked As New Threading.ManualResetEventSlim
+        Host.Server.Log = Sub(line)
+                              If line.Contains("fn=count_responses") Then
+                                  counting.Set()
+                                  clicked.Wait(5000)
+                              End If
+                          End Sub
+        Try
+            Dim tick = Threading.Tasks.Task.Run(AddressOf Host.AddIn.CheckResponses)
+            Assert.True(counting.Wait(5000))
+            Threading.Tasks.Task.Delay(500).ContinueWith(Sub(t) clicked.Set())
+            wn.View.Next()
+            tick.Wait()
+        Finally
+            Host.Server.Log = Nothing
+        End Try
+        Assert.Equal("", Text(wn, "pp_status"))
+        EndShow(wn)
     End Sub
 
     <Fact>

@@ -60,20 +60,36 @@ Namespace Microsoft.Office.Interop.PowerPoint
     End Class
 
     Public Class ChartData
+        Private ReadOnly _workbook As Workbook
+        ''' <summary>A new chart's workbook is open, as AddChart2 leaves it; Quit closes it.</summary>
+        Friend IsOpen As Boolean = True
+
         Friend Sub New(type As XlChartType)
-            Workbook = New Workbook(type)
+            _workbook = New Workbook(type, Me)
         End Sub
 
-        ''' <summary>The data workbook (as Object, as PowerPoint gives it); Sheets(1) holds the values.</summary>
+        ''' <summary>Opens the data workbook again.</summary>
+        Public Sub Activate()
+            IsOpen = True
+        End Sub
+
+        ''' <summary>The data workbook (as Object, as PowerPoint gives it); Sheets(1) holds the values. As in
+        ''' PowerPoint, it can be had only while it is open.</summary>
         Public ReadOnly Property Workbook As Object
+            Get
+                If Not IsOpen Then Throw New System.Runtime.InteropServices.COMException("The chart's data workbook is not open; call ChartData.Activate first.")
+                Return _workbook
+            End Get
+        End Property
     End Class
 
     ''' <summary>The chart's data workbook: one sheet.</summary>
     Public Class Workbook
         Private ReadOnly _sheet As Worksheet
 
-        Friend Sub New(type As XlChartType)
+        Friend Sub New(type As XlChartType, data As ChartData)
             _sheet = New Worksheet(type)
+            Application = New WorkbookApplication(data)
         End Sub
 
         Public ReadOnly Property Sheets(Index As Integer) As Worksheet
@@ -83,12 +99,19 @@ Namespace Microsoft.Office.Interop.PowerPoint
             End Get
         End Property
 
-        Public ReadOnly Property Application As New WorkbookApplication()
+        Public ReadOnly Property Application As WorkbookApplication
     End Class
 
-    ''' <summary>The spreadsheet program behind the data workbook; Quit closes nothing here.</summary>
+    ''' <summary>The spreadsheet program behind the data workbook; Quit closes the workbook.</summary>
     Public Class WorkbookApplication
+        Private ReadOnly _data As ChartData
+
+        Friend Sub New(data As ChartData)
+            _data = data
+        End Sub
+
         Public Sub Quit()
+            _data.IsOpen = False
         End Sub
     End Class
 
