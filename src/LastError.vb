@@ -11,6 +11,7 @@ Public Class LastError
     rk = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Pelrevo")
     If Not rk Is Nothing Then
       ErrorText.Text = CStr(rk.GetValue("ppLastError"))
+      rk.Close()
     End If
 
   End Sub

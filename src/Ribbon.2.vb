@@ -7,7 +7,7 @@ Partial Public Class Ribbon
     ''' <summary>
     ''' The tab and its label are set in InitializeComponent, not here.
     ''' </summary>
-    Private Sub Ribbon_Load(ByVal sender As System.Object, ByVal e As RibbonUIEventArgs) Handles MyBase.Load
+    Private Sub Ribbon_Load_1(ByVal sender As System.Object, ByVal e As RibbonUIEventArgs) Handles MyBase.Load
 
     End Sub
 End Class

@@ -161,8 +161,8 @@ Public Class Ribbon
         Cursor.Current = Cursors.WaitCursor
         ' this subroutine inserts an 'end of poll playground' for the snake game.
         Dim myPinpoint As New PowerPoint.Application
-        ' Any failure skips the remaining steps without a message. Shapes already added stay on
-        ' the slide, and the cursor is still restored below.
+        ' Any failure skips the remaining steps with a message. Shapes already added stay on the
+        ' slide, and the cursor is still restored below.
         Try
             ' The area is inset 25 points on each side, with top 75 and 25 points spare at the
             ' bottom. A 720 x 540 slide gives 670 x 440, ending at y 515. Assigning to Integer
@@ -199,6 +199,7 @@ Public Class Ribbon
             PPsnake.TextFrame.TextRange.Font.Color.RGB = RGB(0, 0, 0)
             PPsnake.TextFrame.TextRange.Text = "Free audience polling for PowerPoint"
         Catch ex As Exception
+            MsgBox(ThisAddIn.getText(10), MsgBoxStyle.Critical, "Pelrevo Error")
         End Try
         Cursor.Current = Cursors.Default
     End Sub

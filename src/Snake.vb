@@ -60,11 +60,10 @@ Public Class Snake
         Snakes = _Snakes
         Randomize()
         BodyColour = RGB(255 * Rnd(), 255 * Rnd(), 255 * Rnd()) ' Get a random colour
-        ' This scales the packed RGB integer as a whole, e.g. pure red 100 becomes 80.
-        HeadColour = CInt(dBuffer * BodyColour)
-        ' The comparison uses the packed value RGB(200,200,200) = 13158600, where the blue channel
-        ' weighs most.
-        If HeadColour < RGB(200, 200, 200) Then
+        ' Each channel is scaled, so the head is a darker shade of the body, e.g. red 100 becomes 80.
+        HeadColour = RGB(dBuffer * (BodyColour And 255), dBuffer * ((BodyColour \ 256) And 255), dBuffer * (BodyColour \ 65536))
+        ' A light head, whose channels average 128 or more, gets black text; a dark one white.
+        If ((HeadColour And 255) + ((HeadColour \ 256) And 255) + (HeadColour \ 65536)) / 3 >= 128 Then
             FontColour = RGB(0, 0, 0)
         Else
             FontColour = RGB(255, 255, 255)

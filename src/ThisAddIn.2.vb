@@ -91,6 +91,9 @@ Public NotInheritable Class ThisAddIn
     End Sub
 
     Private Sub ThisAddIn_Shutdown() Handles Me.Shutdown
+        _timer.Dispose()
+        _snaketimer.Dispose()
+        snake_timer.Dispose()
         _timer = Nothing
         _snaketimer = Nothing
 
@@ -589,8 +592,10 @@ Public NotInheritable Class ThisAddIn
 
 
     Public Sub PlaySnake()
-        If snakeUpdating Then Exit Sub
-        snakeUpdating = True
+        SyncLock Snakes
+            If snakeUpdating Then Exit Sub
+            snakeUpdating = True
+        End SyncLock
 
         Dim direction As String
         Dim username As String
@@ -604,6 +609,7 @@ Public NotInheritable Class ThisAddIn
             For i = LBound(temp) To UBound(temp)
                 Dim temp2
                 temp2 = Split(temp(i), ":")
+                If UBound(temp2) < 1 Then Continue For
                 username = temp2(0)
                 direction = temp2(1)
 
