@@ -665,14 +665,14 @@ Partial Public NotInheritable Class ThisAddIn
                                     ' The index in the name lets the group below pick up exactly
                                     ' these shapes.
                                     shLabel.Name = "pp_up_label_" & CStr(i)
-                                    shLabel.TextFrame.AutoSize = False
-                                    shLabel.TextFrame.VerticalAnchor = 3 'MiddleAlign
-                                    shLabel.TextFrame.TextRange.ParagraphFormat.Alignment = 3 'align right
+                                    shLabel.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+                                    shLabel.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
+                                    shLabel.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignRight
                                     shLabel.TextFrame.TextRange.Font.Name = "Segoe UI"
                                     shLabel.TextFrame.TextRange.Text = aData(0)
                                     shLabel.TextFrame.TextRange.Font.Size = "12"
                                     shLabel.TextFrame.TextRange.Font.Color.RGB = RGB(0, 0, 0)
-                                    shLabel.TextFrame.WordWrap = 0
+                                    shLabel.TextFrame.WordWrap = MsoTriState.msoFalse
                                     shLabel = Nothing
 
                                     'set the bar width based on the iMax
@@ -681,16 +681,16 @@ Partial Public NotInheritable Class ThisAddIn
                                     'position and draw the value bar
                                     shValue = sl.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iStartX, iStartY, iBarHt, iRowHt)
                                     shValue.Name = "pp_up_value_" & CStr(i)
-                                    shValue.TextFrame.AutoSize = False
-                                    shValue.TextFrame.VerticalAnchor = 3 'MiddleAlign
-                                    shValue.TextFrame.TextRange.ParagraphFormat.Alignment = 1 'align left
+                                    shValue.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+                                    shValue.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
+                                    shValue.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignLeft
                                     shValue.TextFrame.TextRange.Font.Name = "Segoe UI"
                                     ' Percent of the summed counts, rounded, so 1 of 4 shows "1
                                     ' (25%)".
                                     shValue.TextFrame.TextRange.Text = aData(1) & " (" & (CInt(aData(1)) / iTotal * 100).ToString("F0") & "%)"
                                     shValue.TextFrame.TextRange.Font.Size = "10"
                                     shValue.TextFrame.TextRange.Font.Color.RGB = RGB(255, 255, 255)
-                                    shValue.TextFrame.WordWrap = 0
+                                    shValue.TextFrame.WordWrap = MsoTriState.msoFalse
                                     shValue.Fill.BackColor.RGB = RGB(68, 114, 196)
                                     shValue.Line.Visible = MsoTriState.msoFalse
                                     shValue = Nothing
@@ -921,10 +921,10 @@ Partial Public NotInheritable Class ThisAddIn
 
                 Catch ex2 As Exception
                     shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iPicWidth, iPicHeight, lngPicWidth, lngPicHeight)
-                    shPoll.TextFrame.AutoSize = 0
-                    shPoll.TextFrame.HorizontalAnchor = 2 'CenterAlign
-                    shPoll.TextFrame.VerticalAnchor = 3 'MiddleAlign
-                    shPoll.TextFrame.TextRange.ParagraphFormat.Alignment = 2 'align centre
+                    shPoll.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+                    shPoll.TextFrame.HorizontalAnchor = MsoHorizontalAnchor.msoAnchorCenter
+                    shPoll.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
+                    shPoll.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignCenter
                     shPoll.Fill.Solid()
                     shPoll.Fill.Transparency = 0.5
                     shPoll.Fill.ForeColor.RGB = RGB(210, 210, 210)
@@ -1003,10 +1003,10 @@ Partial Public NotInheritable Class ThisAddIn
             ' ProcessSlide reads this back and needs exactly three '#'-separated parts, so a poll
             ' type containing '#' would leave its defaults in place.
             shTb.AlternativeText = polltype & "#" & multichoice.ToString & "#" & capture.ToString
-            shTb.TextFrame.AutoSize = 0
-            shTb.TextFrame.HorizontalAnchor = 2 'CenterAlign
-            shTb.TextFrame.VerticalAnchor = 3 'MiddleAlign
-            shTb.TextFrame.TextRange.ParagraphFormat.Alignment = 2 'align centre
+            shTb.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+            shTb.TextFrame.HorizontalAnchor = MsoHorizontalAnchor.msoAnchorCenter
+            shTb.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
+            shTb.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignCenter
             shTb.TextFrame.TextRange.Font.Name = "Segoe UI"
             shTb.TextFrame.TextRange.Text = "0"
             shTb.TextFrame.TextRange.Font.Size = "14"
@@ -1018,7 +1018,7 @@ Partial Public NotInheritable Class ThisAddIn
             shPoll.Name = "pelrevo"
             ' The tile stores the choice count; ProcessSlide and ResetSlide read it back.
             shPoll.AlternativeText = iChoices
-            shPoll.TextFrame.AutoSize = 0
+            shPoll.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
             shPoll.Fill.Solid()
             shPoll.Fill.ForeColor.RGB = RGB(255, 255, 255)
             shPoll.Fill.Transparency = 0.85
@@ -1031,14 +1031,14 @@ Partial Public NotInheritable Class ThisAddIn
             'insert status textbox
             Dim shStatus As Microsoft.Office.Interop.PowerPoint.Shape = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iWidth - 250 + 45, iHeight - 15, 250, 15)
             shStatus.Name = "pp_status"
-            shStatus.TextFrame.AutoSize = 0
-            shStatus.TextFrame.VerticalAnchor = 3 'MiddleAlign
+            shStatus.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+            shStatus.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
             shStatus.TextFrame.TextRange.Font.Name = "Segoe UI"
             shStatus.TextFrame.TextRange.Font.Size = "9"
             shStatus.TextFrame.TextRange.Font.Color.RGB = RGB(255, 0, 0)
             shStatus.TextFrame.TextRange.Text = ""
-            shStatus.TextFrame.WordWrap = 0
-            shStatus.TextFrame.TextRange.ParagraphFormat.Alignment = 3 'align right
+            shStatus.TextFrame.WordWrap = MsoTriState.msoFalse
+            shStatus.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignRight
             Return True
 
         Catch ex As Exception
@@ -1075,12 +1075,12 @@ Partial Public NotInheritable Class ThisAddIn
 
             shCT = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, lngCTTopx, lngCTTopy, lngCTWidth, lngCTHeight)
             shCT.Name = "pp_livecomment"
-            shCT.TextFrame.AutoSize = 0
-            shCT.TextFrame.VerticalAnchor = 3 'MiddleAlign
+            shCT.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
+            shCT.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
             shCT.TextFrame.TextRange.Font.Name = "Segoe UI"
             shCT.TextFrame.TextRange.Font.Size = "24"
             shCT.TextFrame.TextRange.Font.Color.RGB = RGB(100, 100, 100)
-            shCT.TextFrame.TextRange.ParagraphFormat.Alignment = 2 'align centre
+            shCT.TextFrame.TextRange.ParagraphFormat.Alignment = PpParagraphAlignment.ppAlignCenter
             shCT.TextFrame.TextRange.Text = "[Live Comment]"
             Return True
         Catch ex As Exception

@@ -45,8 +45,8 @@ Public Class WordCloud
 
             Dim sh As PowerPoint.Shape = sl.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, x, y, wWidth, wHeight)
             sh.Name = "pp_cloud"
-            sh.TextFrame.AutoSize = 0
-            sh.TextFrame.WordWrap = 0
+            sh.TextFrame.AutoSize = PowerPoint.PpAutoSize.ppAutoSizeNone
+            sh.TextFrame.WordWrap = MsoTriState.msoFalse
             sh.TextFrame.TextRange.Font.Name = "Segoe UI"
             sh.TextFrame.TextRange.Font.Size = size
             sh.TextFrame.TextRange.Font.Color.RGB = lColors(n Mod lColors.Length)

@@ -159,7 +159,7 @@ Public Class legacy 'This module is no longer in use after I rolled my own AutoF
                     dPercent = Math.Round(dResults(Mid(UCase(sName), 7)) / dTotal, 2)
 					iVotes = dResults(Mid(UCase(sName), 7))
 					dPrevTop = shp.Top + shp.Height
-					shp.Height = dPercent * 200
+					shp.Height = dPercent * MAX_HEIGHT
 					shp.Top = dPrevTop - shp.Height
                 Else
                     dPercent = 0
