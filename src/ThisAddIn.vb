@@ -40,7 +40,6 @@ Partial Public NotInheritable Class ThisAddIn
     Public Shared strPPTversion As String
     Dim shCounter As PowerPoint.Shape
     Dim shStatus As PowerPoint.Shape
-    Dim shCloud As PowerPoint.Shape
     Dim shHolder As PowerPoint.Shape
     Dim shLiveComment As PowerPoint.Shape
     Public Shared strSubDomain As String
@@ -100,11 +99,10 @@ Partial Public NotInheritable Class ThisAddIn
 
 
             Dim s As Assembly = Assembly.GetExecutingAssembly
-            Dim Path As String = s.Location
             ' CodeBase gives the folder the add-in was loaded from; Location can point at a shadow
             ' copy.
             Dim uri1 As New Uri(s.CodeBase)
-            installdir = System.IO.Path.GetDirectoryName(uri1.LocalPath.ToString())
+            installdir = System.IO.Path.GetDirectoryName(uri1.LocalPath)
 
             regkey.Close()
 
@@ -233,13 +231,11 @@ Partial Public NotInheritable Class ThisAddIn
 
             ' PowerPoint runs as a single instance, so New attaches to the running application.
             Dim pptapp As Microsoft.Office.Interop.PowerPoint.Application = New Microsoft.Office.Interop.PowerPoint.Application
-            Dim blnComADD As Boolean = False
             ' AddIns lists the macro add-ins only, so one named "pelrevo" beside this COM add-in
             ' raises the warning.
             For Each loadedAddIn As PowerPoint.AddIn In pptapp.AddIns
                 If loadedAddIn.Name.ToLower = "pelrevo" Then
                     MsgBox("WARNING! You appear to have both the COM and Macro PelreVo Add-Ins enabled and this will prevent polling results from being displayed.  Please disable one of these Add-Ins before polling.  To disable go to File > Options > Add-Ins.", MsgBoxStyle.Information, "PelreVo")
-                    blnComADD = True 'this is the macro addin
                 End If
             Next
 
@@ -257,12 +253,12 @@ Partial Public NotInheritable Class ThisAddIn
 
         'set up the shapes
         Dim iChoices As Integer = 0
-        Dim shCloud As PowerPoint.Shape
+        Dim shChart As PowerPoint.Shape
         Dim shHolder As PowerPoint.Shape
         Dim sMyName As String
         Try
             For Each s In sl.Shapes.Cast(Of PowerPoint.Shape).ToList()
-                If s.Name = "pp_chart" Then shCloud = s
+                If s.Name = "pp_chart" Then shChart = s
                 If s.Name = "pelrevo" Then
                     ' A non-numeric value makes CInt throw, which skips the rest of this reset
                     ' through the Catch. Left at 0, the chart loop below writes no rows.
@@ -305,19 +301,19 @@ Partial Public NotInheritable Class ThisAddIn
                 ' drop the chart and show the holder, whose bounds their results use.
                 If aAllNames(0) <> "WordCloud" And aAllNames(0) <> "Up Vote" Then
                     shHolder.Visible = MsoTriState.msoFalse
-                    shCloud.Visible = MsoTriState.msoTrue
+                    shChart.Visible = MsoTriState.msoTrue
                 Else
-                    If shCloud IsNot Nothing Then
-                        shCloud.Delete()
-                        shCloud = Nothing
+                    If shChart IsNot Nothing Then
+                        shChart.Delete()
+                        shChart = Nothing
                     End If
                     shHolder.Visible = MsoTriState.msoTrue
 
                 End If
             End If
 
-            If shCloud IsNot Nothing Then
-                Dim cd As ChartData = shCloud.Chart.ChartData
+            If shChart IsNot Nothing Then
+                Dim cd As ChartData = shChart.Chart.ChartData
                 ' The data workbook was quit after the last edit, so it is opened again first.
                 cd.Activate()
                 ' Writes one row per choice below the header row. With iChoices = 4, A2:A5 become
@@ -328,7 +324,7 @@ Partial Public NotInheritable Class ThisAddIn
                     cd.Workbook.Sheets(1).Range("B" & (i + 1).ToString).Value = val
                     ' Undoes the filtering GetResponses applies to zero-vote pie and doughnut
                     ' slices.
-                    shCloud.Chart.ChartGroups(1).FullCategoryCollection(i).IsFiltered = False
+                    shChart.Chart.ChartGroups(1).FullCategoryCollection(i).IsFiltered = False
 
                 Next
                 ' Quits the chart's data workbook once the edits are written.
@@ -354,14 +350,13 @@ Partial Public NotInheritable Class ThisAddIn
             Dim sl As Slide = Wn.View.Slide
             Dim iChoices As Integer = CInt(PelreVo.legacy.ResetSlide(sl))
             'set up the shapes
-            Dim shCloud As PowerPoint.Shape = Nothing
+            Dim shChart As PowerPoint.Shape = Nothing
             ' Cleared so a slide without these shapes does not keep the previous slide's
             ' references.
             shCounter = Nothing
             shHolder = Nothing
             shLiveComment = Nothing
             shStatus = Nothing
-            shCounter = Nothing
             For Each s As PowerPoint.Shape In sl.Shapes
                 'sets up the size of the communication tile, and the iChoices count
                 If s.Name = "pelrevo" Then
@@ -400,7 +395,7 @@ Partial Public NotInheritable Class ThisAddIn
                     Case "PP_STATUS"
                         shStatus = s
                     Case "PP_CHART"
-                        shCloud = s
+                        shChart = s
                     Case "PP_HOLDER"
                         shHolder = s
                     Case "PP_LIVECOMMENT"
@@ -429,18 +424,18 @@ Partial Public NotInheritable Class ThisAddIn
                 PelreVo.ThisAddIn.iChoices = iChoices
                 PelreVo.ThisAddIn.ResetSlide(sl, 0)
 
-                If shCloud IsNot Nothing Then
+                If shChart IsNot Nothing Then
                     ' For chart types the chart stays hidden during voting, and the holder takes
                     ' its exact place and size; GetResponses swaps them back. This list also
                     ' matches "3d Pie Chart".
                     Select Case PollType
                         Case "Bar Chart", "3D Bar Chart", "Pie Chart", "3D Pie Chart", "3d Pie Chart", "3D Pie Exploded", "Doughnut", "Doughnut Exploded"
-                            shCloud.Visible = MsoTriState.msoFalse
+                            shChart.Visible = MsoTriState.msoFalse
                             If shHolder IsNot Nothing Then
-                                shHolder.Left = shCloud.Left
-                                shHolder.Top = shCloud.Top
-                                shHolder.Width = shCloud.Width
-                                shHolder.Height = shCloud.Height
+                                shHolder.Left = shChart.Left
+                                shHolder.Top = shChart.Top
+                                shHolder.Width = shChart.Width
+                                shHolder.Height = shChart.Height
                                 shHolder.Visible = MsoTriState.msoTrue
                             End If
                     End Select
@@ -500,37 +495,37 @@ Partial Public NotInheritable Class ThisAddIn
 
             Dim pptapp As Microsoft.Office.Interop.PowerPoint.Application = New Microsoft.Office.Interop.PowerPoint.Application
 
-            Dim sSQL As String
+            Dim request As String
             If bZeroise Then
                 pollingFailCount = 0
                 'lets set everything to 0 and start
                 'we need to set the slide timestamp to now
                 slide_timestamp = DateDiff("s", "01/01/1970 00:00:00", Now)
-                sSQL = "fn=clear_responses&userid=" & strUser & "&slidenumber=" & pptapp.ActivePresentation.SlideShowWindow.View.Slide.SlideNumber & "&choices=" & iChoices & "&polltype=" & System.Web.HttpUtility.UrlEncode(PollType) & "&multichoice=" & Multichoice.ToString.ToLower & "&slide_timestamp=" & slide_timestamp.ToString & "&capture=" & Capture.ToString.ToLower
+                request = "fn=clear_responses&userid=" & strUser & "&slidenumber=" & pptapp.ActivePresentation.SlideShowWindow.View.Slide.SlideNumber & "&choices=" & iChoices & "&polltype=" & System.Web.HttpUtility.UrlEncode(PollType) & "&multichoice=" & Multichoice.ToString.ToLower & "&slide_timestamp=" & slide_timestamp.ToString & "&capture=" & Capture.ToString.ToLower
 
             Else
                 ' Word cloud and up-vote counts are scoped to slide_timestamp; other types ask for
                 ' the plain count.
                 Select Case PollType
                     Case "WordCloud"
-                        sSQL = "fn=count_wordcloud&userid=" & strUser & "&slide_timestamp=" & slide_timestamp
+                        request = "fn=count_wordcloud&userid=" & strUser & "&slide_timestamp=" & slide_timestamp
                     Case "Up Vote"
-                        sSQL = "fn=count_upvotes&userid=" & strUser & "&slide_timestamp=" & slide_timestamp
+                        request = "fn=count_upvotes&userid=" & strUser & "&slide_timestamp=" & slide_timestamp
 
                     Case Else
-                        sSQL = "fn=count_responses&userid=" & strUser
+                        request = "fn=count_responses&userid=" & strUser
                 End Select
 
             End If
 
-            If clsService.GetWebRequest(sSQL, 5000) Then
+            If clsService.GetWebRequest(request, 5000) Then
                 'reset the pollingFailCount
                 pollingFailCount = 0
                 If clsService.Data <> "" Then
                     'we have a result
                     Dim aData = Split(clsService.Data, "#")
                     Dim iNewCount As Integer = 0
-                    Dim iCurrCount = 0
+                    Dim iCurrCount As Integer = 0
                     ' The count is the last '#'-separated field, so a reply of "3#8" gives 8. A
                     ' non-numeric field leaves 0.
                     Integer.TryParse(aData(UBound(aData)), iNewCount)
@@ -561,7 +556,6 @@ Partial Public NotInheritable Class ThisAddIn
             'shows a random live comment from a live comment type question
             If PollingOpen = False Then Exit Sub
 
-            Dim pptapp As Microsoft.Office.Interop.PowerPoint.Application = New Microsoft.Office.Interop.PowerPoint.Application
             If clsService.GetWebRequest("fn=get_livecomment&userid=" & strUser, 10000) Then
                 'we have a result
                 If clsService.Data = "" Then
@@ -592,21 +586,21 @@ Partial Public NotInheritable Class ThisAddIn
                 Case "WordCloud"
                     ' Defaults when there is no holder. On a 960 by 540 slide the cloud goes at
                     ' 290, 90 with a size of 600 by 400.
-                    Dim iWidth As Integer = Application.ActivePresentation.PageSetup.SlideWidth - 670
-                    Dim iHeight As Integer = Application.ActivePresentation.PageSetup.SlideHeight - 450
+                    Dim iLeft As Integer = Application.ActivePresentation.PageSetup.SlideWidth - 670
+                    Dim iTop As Integer = Application.ActivePresentation.PageSetup.SlideHeight - 450
                     Dim lngWidth As Integer = 600
                     Dim lngHeight As Integer = 400
                     If shHolder IsNot Nothing Then
-                        iWidth = shHolder.Left
-                        iHeight = shHolder.Top
+                        iLeft = shHolder.Left
+                        iTop = shHolder.Top
                         lngWidth = shHolder.Width
                         lngHeight = shHolder.Height
                     End If
 
                     'grab the word cloud svg
                     If clsService.GetWordCloud("userid=" & strUser & "&ts=" & slide_timestamp.ToString & "&width=" & lngWidth.ToString & "&height=" & lngHeight.ToString & "&justwords=1") Then
-                        Dim wcload As New WordCloud
-                        dCount = wcload.create(sl, clsService.Data, iWidth, iHeight, lngWidth, lngHeight)
+                        Dim cloud As New WordCloud
+                        dCount = cloud.create(sl, clsService.Data, iLeft, iTop, lngWidth, lngHeight)
                     End If
                     If shHolder IsNot Nothing Then shHolder.Visible = MsoTriState.msoFalse
                     sResponses = GetResults()
@@ -817,14 +811,14 @@ Partial Public NotInheritable Class ThisAddIn
         'entry point for all questions. Should probably be renamed InsertQuestion
         Dim pptapp As Microsoft.Office.Interop.PowerPoint.Application = New Microsoft.Office.Interop.PowerPoint.Application
         Dim chartType As Microsoft.Office.Core.XlChartType
-        ' Anchors near the bottom right. On a 960 by 540 slide iWidth is 895 and iHeight 530, so
+        ' Anchors near the bottom right. On a 960 by 540 slide iLeft is 895 and iTop 530, so
         ' the counter sits at 895, 480 and the chart or placeholder at 585, 215.
-        Dim iWidth As Integer = pptapp.ActivePresentation.PageSetup.SlideWidth - 55 - 10
-        Dim iHeight As Integer = pptapp.ActivePresentation.PageSetup.SlideHeight - 10
+        Dim iLeft As Integer = pptapp.ActivePresentation.PageSetup.SlideWidth - 55 - 10
+        Dim iTop As Integer = pptapp.ActivePresentation.PageSetup.SlideHeight - 10
         Dim lngWidth As Integer = 38
         Dim lngHeight As Integer = 35
-        Dim bPelreVo As Boolean = False
-        Dim bCounter As Boolean = False
+        Dim bChart As Boolean = False
+        Dim bHolder As Boolean = False
 
         Try
 
@@ -843,45 +837,45 @@ Partial Public NotInheritable Class ThisAddIn
                 ' the slide. A copy of the list is walked, so no shape after a deleted one is skipped.
                 If UCase(shp.Name) = "PELREVO" Or UCase(shp.Name) = "PP_STATUS" Or UCase(shp.Name) = "PP_CHART" Or UCase(shp.Name) = "PP_HOLDER" Or UCase(shp.Name) = "PP_CLOUD" Or UCase(shp.Name) = "PP_UPVOTE" Then shp.Delete()
             Next
-            Dim bBorderShp As Boolean = False
+            Dim bBarChart As Boolean = False
 
             'now insert the correct chart
             Select Case polltype
                 Case "Bar Chart"
                     chartType = Microsoft.Office.Core.XlChartType.xlColumnClustered
-                    bPelreVo = True
-                    bBorderShp = True
-                    bCounter = True
+                    bChart = True
+                    bBarChart = True
+                    bHolder = True
                 Case "3D Bar Chart"
                     chartType = Microsoft.Office.Core.XlChartType.xl3DColumnClustered
-                    bPelreVo = True
-                    bBorderShp = True
-                    bCounter = True
+                    bChart = True
+                    bBarChart = True
+                    bHolder = True
                 Case "Pie Chart"
                     chartType = Microsoft.Office.Core.XlChartType.xlPie
-                    bPelreVo = True
-                    bCounter = True
+                    bChart = True
+                    bHolder = True
                 Case "3D Pie Chart"
                     chartType = Microsoft.Office.Core.XlChartType.xl3DPie
-                    bPelreVo = True
-                    bCounter = True
+                    bChart = True
+                    bHolder = True
                 Case "3D Pie Exploded"
                     chartType = Microsoft.Office.Core.XlChartType.xl3DPieExploded
-                    bPelreVo = True
-                    bCounter = True
+                    bChart = True
+                    bHolder = True
                 Case "Doughnut"
                     chartType = Microsoft.Office.Core.XlChartType.xlDoughnut
-                    bPelreVo = True
-                    bCounter = True
+                    bChart = True
+                    bHolder = True
                 Case "Doughnut Exploded"
                     chartType = Microsoft.Office.Core.XlChartType.xlDoughnutExploded
-                    bPelreVo = True
-                    bCounter = True
+                    bChart = True
+                    bHolder = True
                 Case "WordCloud"
-                    bCounter = True
+                    bHolder = True
                 Case "Up Vote"
                     chartType = Microsoft.Office.Core.XlChartType.xlBarClustered
-                    bCounter = True
+                    bHolder = True
 
 
                 ' The legacy insert adds its own content. With every flag False, this path then
@@ -892,35 +886,35 @@ Partial Public NotInheritable Class ThisAddIn
             End Select
 
             Dim shPoll As Microsoft.Office.Interop.PowerPoint.Shape
-            If bCounter Then
+            If bHolder Then
                 'insert the placeholder
-                Dim iPicWidth As Integer
-                Dim iPicHeight As Integer
+                Dim iPicLeft As Integer
+                Dim iPicTop As Integer
                 Dim lngPicWidth As Integer
                 Dim lngPicHeight As Integer
                 ' The placeholder image is fetched from the web. If that throws, a grey
                 ' semi-transparent textbox with the same bounds stands in.
                 Try
                     If polltype = "WordCloud" Then
-                        iPicWidth = pptapp.ActivePresentation.PageSetup.SlideWidth - 680
-                        iPicHeight = pptapp.ActivePresentation.PageSetup.SlideHeight - 425
+                        iPicLeft = pptapp.ActivePresentation.PageSetup.SlideWidth - 680
+                        iPicTop = pptapp.ActivePresentation.PageSetup.SlideHeight - 425
                         lngPicWidth = 600
                         lngPicHeight = 400
-                        shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddPicture2("https://cdn1.pollhost.example/cloudholder.png", False, True, iPicWidth, iPicHeight, lngPicWidth, lngPicHeight, MsoPictureCompress.msoPictureCompressDocDefault)
+                        shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddPicture2("https://cdn1.pollhost.example/cloudholder.png", False, True, iPicLeft, iPicTop, lngPicWidth, lngPicHeight, MsoPictureCompress.msoPictureCompressDocDefault)
                         shPoll.Width = lngPicWidth
                         shPoll.Height = lngPicHeight
-                        shPoll.Top = iPicHeight
-                        shPoll.Left = iPicWidth
+                        shPoll.Top = iPicTop
+                        shPoll.Left = iPicLeft
                     Else
-                        iPicWidth = iWidth - 310
-                        iPicHeight = iHeight - 315
+                        iPicLeft = iLeft - 310
+                        iPicTop = iTop - 315
                         lngPicWidth = 300
                         lngPicHeight = 300
-                        shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddPicture2("https://cdn1.pollhost.example/placeholder.png", False, True, iPicWidth, iPicHeight, lngPicWidth, lngPicHeight, MsoPictureCompress.msoPictureCompressDocDefault)
+                        shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddPicture2("https://cdn1.pollhost.example/placeholder.png", False, True, iPicLeft, iPicTop, lngPicWidth, lngPicHeight, MsoPictureCompress.msoPictureCompressDocDefault)
                     End If
 
                 Catch ex2 As Exception
-                    shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iPicWidth, iPicHeight, lngPicWidth, lngPicHeight)
+                    shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iPicLeft, iPicTop, lngPicWidth, lngPicHeight)
                     shPoll.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
                     shPoll.TextFrame.HorizontalAnchor = MsoHorizontalAnchor.msoAnchorCenter
                     shPoll.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
@@ -940,26 +934,26 @@ Partial Public NotInheritable Class ThisAddIn
                 shPoll.Line.Visible = MsoTriState.msoFalse
                 ' Hidden for chart types, whose chart is shown while editing; ProcessSlide swaps
                 ' the two during the show.
-                If bPelreVo Then
+                If bChart Then
                     shPoll.Visible = MsoTriState.msoFalse
                 End If
             End If
             Dim shChart As Microsoft.Office.Interop.PowerPoint.Shape
             Dim cd As Microsoft.Office.Interop.PowerPoint.ChartData
-            If bPelreVo Then
-                shChart = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddChart2(-1, chartType, iWidth - 310, iHeight - 315, 300, 300, True)
+            If bChart Then
+                shChart = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddChart2(-1, chartType, iLeft - 310, iTop - 315, 300, 300, True)
                 shChart.Name = "pp_chart"
                 shChart.Chart.HasTitle = False
                 shChart.Chart.HasLegend = False
                 ' Bar types only get no value axis, narrow gaps and plain values on the bars. Pie
                 ' and doughnut types get label and percent instead.
-                If bBorderShp Then
+                If bBarChart Then
                     shChart.Chart.SetElement(MsoChartElementType.msoElementPrimaryValueAxisNone)
                     shChart.Chart.ChartGroups(1).GapWidth = 25
                 End If
 
-                If bBorderShp = False Then shChart.Chart.ApplyDataLabels(PowerPoint.XlDataLabelsType.xlDataLabelsShowLabelAndPercent)
-                If bBorderShp Then shChart.Chart.ApplyDataLabels(PowerPoint.XlDataLabelsType.xlDataLabelsShowValue)
+                If bBarChart = False Then shChart.Chart.ApplyDataLabels(PowerPoint.XlDataLabelsType.xlDataLabelsShowLabelAndPercent)
+                If bBarChart Then shChart.Chart.ApplyDataLabels(PowerPoint.XlDataLabelsType.xlDataLabelsShowValue)
 
                 If chartType = Microsoft.Office.Core.XlChartType.xlDoughnut Or chartType = Microsoft.Office.Core.XlChartType.xlDoughnutExploded Then
                     shChart.Chart.DoughnutGroups(1).DoughnutHoleSize = 50
@@ -967,7 +961,7 @@ Partial Public NotInheritable Class ThisAddIn
 
                 cd = shChart.Chart.ChartData
                 'label the chart data
-                If bBorderShp Then cd.Workbook.Sheets(1).Range("A1").Value = "Question"
+                If bBarChart Then cd.Workbook.Sheets(1).Range("A1").Value = "Question"
                 cd.Workbook.Sheets(1).Range("B1").Value = "Answer"
                 ' Uses the shared iChoices, 6 after startup unless ProcessSlide changed it. Every
                 ' choice gets value 1 so the preview shows equal parts.
@@ -983,7 +977,7 @@ Partial Public NotInheritable Class ThisAddIn
                         cd.Workbook.Sheets(1).Rows(iChoices + 2).Delete()
                     Next
                 End If
-                If bBorderShp Then
+                If bBarChart Then
                     ' Deletes column 3 twice; the second call hits the column that moved into C,
                     ' so C and D both go.
                     cd.Workbook.Sheets(1).Columns(3).Delete()
@@ -996,7 +990,7 @@ Partial Public NotInheritable Class ThisAddIn
             End If
 
             'add a counter textbox, bottom right
-            Dim shTb As Microsoft.Office.Interop.PowerPoint.Shape = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iWidth, iHeight - 50, lngWidth, lngHeight)
+            Dim shTb As Microsoft.Office.Interop.PowerPoint.Shape = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iLeft, iTop - 50, lngWidth, lngHeight)
             shTb.Fill.Solid()
             shTb.Fill.ForeColor.RGB = RGB(210, 105, 30)
             shTb.Name = "counter"
@@ -1014,7 +1008,7 @@ Partial Public NotInheritable Class ThisAddIn
             shTb = Nothing
 
             'add a textbox, bottom right, 85% transparent
-            shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iWidth, iHeight - 50, lngWidth, lngHeight)
+            shPoll = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iLeft, iTop - 50, lngWidth, lngHeight)
             shPoll.Name = "pelrevo"
             ' The tile stores the choice count; ProcessSlide and ResetSlide read it back.
             shPoll.AlternativeText = iChoices
@@ -1029,7 +1023,7 @@ Partial Public NotInheritable Class ThisAddIn
 
 
             'insert status textbox
-            Dim shStatus As Microsoft.Office.Interop.PowerPoint.Shape = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iWidth - 250 + 45, iHeight - 15, 250, 15)
+            Dim shStatus As Microsoft.Office.Interop.PowerPoint.Shape = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iLeft - 250 + 45, iTop - 15, 250, 15)
             shStatus.Name = "pp_status"
             shStatus.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
             shStatus.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
