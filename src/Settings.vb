@@ -17,7 +17,7 @@ Partial Public Class Settings
         strCallData = strCallData & "input_box=" & ThisAddIn.cComments & "&"
         strCallData = strCallData & "ppt_version=" & System.Web.HttpUtility.UrlEncode(ThisAddIn.strPPTversion) & "&"
         strCallData = strCallData & "pp_version=3.0 r647&"
-        strCallData = strCallData & "pp_type=" & System.Web.HttpUtility.UrlEncode("COM")
+        strCallData = strCallData & "pp_type=" & System.Web.HttpUtility.UrlEncode(ThisAddIn.APP_TYPE)
 
         strResponse = ThisAddIn.GetWebRequest("https://addin.audience-vote.example/wp-content/themes/audiencevote/alternativeCall.php?action=run_ajax&fn=start_session&new_algo=2", strCallData)
 

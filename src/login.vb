@@ -19,10 +19,10 @@ Public Class login
             Return
         End If
 
-        Dim url As String = "fn=login&user=" & HttpUtility.UrlEncode(ThisAddIn.strUser)
-        url &= "&password=" & HttpUtility.UrlEncode(ThisAddIn.strPassword)
+        Dim request As String = "fn=login&user=" & HttpUtility.UrlEncode(ThisAddIn.strUser)
+        request &= "&password=" & HttpUtility.UrlEncode(ThisAddIn.strPassword)
 
-        If Not ThisAddIn.clsService.GetWebRequest(url, 10000) Then
+        If Not ThisAddIn.clsService.GetWebRequest(request, 10000) Then
             Cursor.Current = Cursors.Default
             MsgBox(ThisAddIn.clsService.Data, MsgBoxStyle.Critical, "PelreVo")
             Return
@@ -60,8 +60,8 @@ Public Class login
         Dim regkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Pelrevo")
 
         If Not regkey Is Nothing Then
-            Dim getURL As String = "fn=get_version&type=COM&version=4.2 r002&userid=" & ThisAddIn.strUser
-            If ThisAddIn.clsService.GetWebRequest(getURL, 10000) Then
+            Dim versionRequest As String = "fn=get_version&type=" & ThisAddIn.APP_TYPE & "&version=" & ThisAddIn.CURRENT_VERSION & "&userid=" & ThisAddIn.strUser
+            If ThisAddIn.clsService.GetWebRequest(versionRequest, 10000) Then
                 ThisAddIn.newVersion = ThisAddIn.clsService.Data
 
                 If ThisAddIn.newVersion <> "" Then
@@ -95,11 +95,11 @@ Public Class login
         Process.Start("https://www.pelrevo.example")
     End Sub
 
-    Private Sub Settings_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub login_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         txtUserName.Focus()
     End Sub
 
-    Private Sub Settings_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub login_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Focus set in Load may not hold before the form is visible, so it is set again here.
         txtUserName.Focus()
     End Sub

@@ -99,12 +99,12 @@ Partial Public Class Ribbon
             application.ActiveWindow.Selection.SlideRange.Shapes.AddPicture2("https://qr.pelrevo.example/qr.php?qr=https://" & ThisAddIn.strSubDomain & ".pelrevo.example%3Fqr%3D" & ThisAddIn.strQR, MsoTriState.msoFalse, MsoTriState.msoTrue, application.ActivePresentation.PageSetup.SlideWidth - 185, 50)
             ' The box spans SlideWidth-275 to SlideWidth-25 at top 30. On a 720-point slide it
             ' runs from 445 to 695, with right-aligned text ending over the QR image at 535.
-            Dim pres As PowerPoint.Shape = application.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, application.ActivePresentation.PageSetup.SlideWidth - 275, 30, 250, 20)
-            pres.Name = "PP_address"
-            pres.TextFrame.TextRange.Font.Name = "Segoe UI"
-            pres.TextFrame.TextRange.Font.Size = "12"
-            pres.TextFrame.TextRange.Text = "https://" & ThisAddIn.strSubDomain & ".pelrevo.example/"
-            pres.TextFrame.TextRange.ParagraphFormat.Alignment = PowerPoint.PpParagraphAlignment.ppAlignRight
+            Dim PPaddress As PowerPoint.Shape = application.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, application.ActivePresentation.PageSetup.SlideWidth - 275, 30, 250, 20)
+            PPaddress.Name = "PP_address"
+            PPaddress.TextFrame.TextRange.Font.Name = "Segoe UI"
+            PPaddress.TextFrame.TextRange.Font.Size = "12"
+            PPaddress.TextFrame.TextRange.Text = "https://" & ThisAddIn.strSubDomain & ".pelrevo.example/"
+            PPaddress.TextFrame.TextRange.ParagraphFormat.Alignment = PowerPoint.PpParagraphAlignment.ppAlignRight
             System.Windows.Forms.Cursor.Current = Cursors.Default
         Catch ex As Exception
             ThisAddIn.RecordError(ex)
@@ -129,10 +129,10 @@ Partial Public Class Ribbon
         If ThisAddIn.SessionOpen = True Then
             ' The stop request names the user, so it must be sent before any local state is
             ' cleared.
-            Dim strResult As String = "action=run_ajax&fn=stop_session&userid=" & ThisAddIn.strUser
+            Dim request As String = "action=run_ajax&fn=stop_session&userid=" & ThisAddIn.strUser
             ' If the request fails, the server's text is shown and the session, subdomain and
             ' voting group stay as they were.
-            If ThisAddIn.clsService.GetWebRequest(strResult, 10000) = True Then
+            If ThisAddIn.clsService.GetWebRequest(request, 10000) = True Then
                 MsgBox("Polling has now stopped.", MsgBoxStyle.Information, "PelreVo")
                 ' polling session was open
                 ThisAddIn.strSubDomain = String.Empty
