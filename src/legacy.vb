@@ -130,9 +130,7 @@ Public Class legacy 'This module is no longer in use after I rolled my own AutoF
 		Dim dTotal As Double
 		Dim iVotes As Integer
 		Dim dPrevTop As Double
-		Dim d As Dictionary(Of String, String)
 		Dim dResults As Dictionary(Of String, String)
-        d = New Dictionary(Of String, String)
 		dResults = New Dictionary(Of String, String)
 		' Expects letter:votes pairs joined by "#", with the total last, e.g. "A:3#B:9#12".
 		aResults = Split(result, "#")
@@ -144,7 +142,6 @@ Public Class legacy 'This module is no longer in use after I rolled my own AutoF
 		For i = 0 To UBound(aResults) - 1
 			aQuestion = Split(aResults(i), ":")
             ' A repeated letter, in any case, makes Dictionary.Add throw.
-            d.Add(UCase(aQuestion(0)), aQuestion(0))
             dResults.Add(UCase(aQuestion(0)), aQuestion(1))
         Next i
         dTotal = aResults(UBound(aResults))
