@@ -14,10 +14,10 @@ Public Class Ribbon
     End Sub
 
     Private Sub QRCode_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles QRCode.Click
-        Dim myPinpoint As New PowerPoint.Application
+        Dim myPowerPoint As New PowerPoint.Application
         Try
             ' this next statement will also trigger an exception if no presentation is open
-            If myPinpoint.ActivePresentation.Slides.Count > 0 Then
+            If myPowerPoint.ActivePresentation.Slides.Count > 0 Then
                 ' check if the user is logged in
                 If ThisAddIn.strUser = String.Empty Or ThisAddIn.strUser = "demo" Or ThisAddIn.strSubDomain = "" Then
                     Dim login As New Login(Me, "QR Code")
@@ -44,10 +44,10 @@ Public Class Ribbon
     End Sub
 
     Private Sub InsertAnswer_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles InsertAnswer.Click
-        Dim myPinpoint As New PowerPoint.Application
+        Dim myPowerPoint As New PowerPoint.Application
         Try
             ' this next statement will also trigger an exception if no presentation is open
-            If myPinpoint.ActivePresentation.Slides.Count > 0 Then
+            If myPowerPoint.ActivePresentation.Slides.Count > 0 Then
                 Dim InsertForm As New InsertPoll
                 InsertForm.ShowDialog()
             Else
@@ -73,17 +73,17 @@ Public Class Ribbon
     Public Sub GetQR()
         Cursor.Current = Cursors.WaitCursor
 
-        Dim myPinpoint As New PowerPoint.Application
+        Dim myPowerPoint As New PowerPoint.Application
         ' The picture goes 185 points in from the slide's right edge and 50 down, and the -1 sizes
         ' keep the image's own size. On a 720-point-wide slide its left edge is 535. The ":", "?"
         ' and "=" of the voting address are written escaped so they stay inside the chl parameter
         ' instead of splitting the outer query.
-        myPinpoint.ActiveWindow.Selection.SlideRange.Shapes.AddPicture("http://chart.apis.google.com/chart?cht=qr&chs=200x200&chl=https%3A//" & ThisAddIn.strSubDomain & ".pelrevo.com%3Fqr%3D" & ThisAddIn.strQR & "&chld=H|0", Microsoft.Office.Core.MsoTriState.msoTrue, Microsoft.Office.Core.MsoTriState.msoTrue, myPinpoint.ActivePresentation.PageSetup.SlideWidth - 185, 50, -1, -1)
+        myPowerPoint.ActiveWindow.Selection.SlideRange.Shapes.AddPicture("http://chart.apis.google.com/chart?cht=qr&chs=200x200&chl=https%3A//" & ThisAddIn.strSubDomain & ".pelrevo.com%3Fqr%3D" & ThisAddIn.strQR & "&chld=H|0", Microsoft.Office.Core.MsoTriState.msoTrue, Microsoft.Office.Core.MsoTriState.msoTrue, myPowerPoint.ActivePresentation.PageSetup.SlideWidth - 185, 50, -1, -1)
 
         ' A 250-wide box that starts 275 points in from the right ends 25 points before the edge.
         ' On a 720 slide it spans 445 to 695, at y 30, just above the QR image at y 50. Right
         ' alignment keeps the address text flush with that margin.
-        Dim PPaddress As PowerPoint.Shape = myPinpoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, myPinpoint.ActivePresentation.PageSetup.SlideWidth - 275, 30, 250, 20)
+        Dim PPaddress As PowerPoint.Shape = myPowerPoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, myPowerPoint.ActivePresentation.PageSetup.SlideWidth - 275, 30, 250, 20)
         PPaddress.Name = "PP_address"
         PPaddress.TextFrame.TextRange.Font.Name = "Segoe UI"
         PPaddress.TextFrame.TextRange.Font.Size = "12"
@@ -160,21 +160,21 @@ Public Class Ribbon
     Public Sub InsertSnake()
         Cursor.Current = Cursors.WaitCursor
         ' this subroutine inserts an 'end of poll playground' for the snake game.
-        Dim myPinpoint As New PowerPoint.Application
+        Dim myPowerPoint As New PowerPoint.Application
         ' Any failure skips the remaining steps with a message. Shapes already added stay on the
         ' slide, and the cursor is still restored below.
         Try
             ' The area is inset 25 points on each side, with top 75 and 25 points spare at the
             ' bottom. A 720 x 540 slide gives 670 x 440, ending at y 515. Assigning to Integer
             ' rounds the slide's Single sizes.
-            Dim ScreenWidth As Integer = myPinpoint.ActiveWindow.Presentation.PageSetup.SlideWidth - 50
-            Dim ScreenHeight As Integer = myPinpoint.ActiveWindow.Presentation.PageSetup.SlideHeight - 100
+            Dim ScreenWidth As Integer = myPowerPoint.ActiveWindow.Presentation.PageSetup.SlideWidth - 50
+            Dim ScreenHeight As Integer = myPowerPoint.ActiveWindow.Presentation.PageSetup.SlideHeight - 100
 
             ' draw box for snake
-            Dim logo As PowerPoint.Shape = myPinpoint.ActiveWindow.Selection.SlideRange.Shapes.AddPicture("https://www.pelrevo.com/wp-content/themes/pelrevo/img/logo.png", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, 25, 10, 210, 45)
+            Dim logo As PowerPoint.Shape = myPowerPoint.ActiveWindow.Selection.SlideRange.Shapes.AddPicture("https://www.pelrevo.com/wp-content/themes/pelrevo/img/logo.png", Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoTrue, 25, 10, 210, 45)
             logo.Name = "snake_logo"
 
-            Dim snakeArea As PowerPoint.Shape = myPinpoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, 25, 75, ScreenWidth, ScreenHeight)
+            Dim snakeArea As PowerPoint.Shape = myPowerPoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, 25, 75, ScreenWidth, ScreenHeight)
             snakeArea.Name = "snake_playground"
             snakeArea.Fill.Solid()
             snakeArea.Fill.ForeColor.RGB = RGB(225, 225, 225)
@@ -189,7 +189,7 @@ Public Class Ribbon
             snakeArea.TextFrame.TextRange.Font.Color.RGB = RGB(0, 0, 0)
             snakeArea.TextFrame.TextRange.Text = "To start Snake, please press 'Start Polling' and login before running your presentation."
 
-            Dim PPsnake As PowerPoint.Shape = myPinpoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, 17, 53, 250, 22)
+            Dim PPsnake As PowerPoint.Shape = myPowerPoint.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(Microsoft.Office.Core.MsoTextOrientation.msoTextOrientationHorizontal, 17, 53, 250, 22)
             PPsnake.Name = "snake_text"
             PPsnake.TextFrame.AutoSize = PowerPoint.PpAutoSize.ppAutoSizeNone
             PPsnake.TextFrame.HorizontalAnchor = Microsoft.Office.Core.MsoHorizontalAnchor.msoAnchorNone

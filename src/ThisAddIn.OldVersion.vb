@@ -340,19 +340,19 @@ Public NotInheritable Class ThisAddIn
 
                 Case Else
                     Dim strOutput() As String = Split(lRes, "#")
-                    Dim cur_count As Integer = 0
                     Dim new_count As Integer = 0
-                    Integer.TryParse(strOutput(UBound(strOutput)), cur_count)
-                    Integer.TryParse(shCounter.TextFrame.TextRange.Text, new_count)
+                    Dim cur_count As Integer = 0
+                    Integer.TryParse(strOutput(UBound(strOutput)), new_count)
+                    Integer.TryParse(shCounter.TextFrame.TextRange.Text, cur_count)
 
-                    If cur_count > new_count Then
+                    If new_count > cur_count Then
 
                         'Adjust font size for poll counter
-                        If cur_count.ToString.Length > 3 Then shCounter.TextFrame.TextRange.Font.Size = 10
-                        If cur_count.ToString.Length >= 5 Then shCounter.TextFrame.TextRange.Font.Size = 8
+                        If new_count.ToString.Length > 3 Then shCounter.TextFrame.TextRange.Font.Size = 10
+                        If new_count.ToString.Length >= 5 Then shCounter.TextFrame.TextRange.Font.Size = 8
 
                         'update the counter box with the latest count
-                        shCounter.TextFrame.TextRange.Text = cur_count.ToString
+                        shCounter.TextFrame.TextRange.Text = new_count.ToString
 
                     End If
 
@@ -403,19 +403,19 @@ Public NotInheritable Class ThisAddIn
 
             Case Else
                 Dim strOutput() As String = Split(lRes, "#")
-                Dim cur_count As Integer = 0
                 Dim new_count As Integer = 0
-                Integer.TryParse(strOutput(UBound(strOutput)), cur_count)
-                Integer.TryParse(shCounter.TextFrame.TextRange.Text, new_count)
+                Dim cur_count As Integer = 0
+                Integer.TryParse(strOutput(UBound(strOutput)), new_count)
+                Integer.TryParse(shCounter.TextFrame.TextRange.Text, cur_count)
 
-                If cur_count > new_count Then
+                If new_count > cur_count Then
 
                     'Adjust font size for poll counter
-                    If cur_count.ToString.Length > 3 Then shCounter.TextFrame.TextRange.Font.Size = 10
-                    If cur_count.ToString.Length >= 5 Then shCounter.TextFrame.TextRange.Font.Size = 8
+                    If new_count.ToString.Length > 3 Then shCounter.TextFrame.TextRange.Font.Size = 10
+                    If new_count.ToString.Length >= 5 Then shCounter.TextFrame.TextRange.Font.Size = 8
 
                     'update the counter box with the latest count
-                    shCounter.TextFrame.TextRange.Text = cur_count.ToString
+                    shCounter.TextFrame.TextRange.Text = new_count.ToString
 
                 End If
 
@@ -601,41 +601,41 @@ Public NotInheritable Class ThisAddIn
         Dim username As String
 
         Dim i As Integer
-        Dim temp
+        Dim entries
 
         If snakeStatus <> "" Then
-            temp = Split(snakeStatus, "#")
+            entries = Split(snakeStatus, "#")
 
-            For i = LBound(temp) To UBound(temp)
-                Dim temp2
-                temp2 = Split(temp(i), ":")
-                If UBound(temp2) < 1 Then Continue For
-                username = temp2(0)
-                direction = temp2(1)
+            For i = LBound(entries) To UBound(entries)
+                Dim entry
+                entry = Split(entries(i), ":")
+                If UBound(entry) < 1 Then Continue For
+                username = entry(0)
+                direction = entry(1)
 
                 ' If user file has not already been added, add it
                 If Not Snakes.Contains(username) Then
-                    Dim Zertien As New Snake
-                    Zertien.Grow(iLength, shPlayground, sl, dWidth, Playground, PlaygroundShapeLibrary, Snakes)
-                    Zertien.Name = username
-                    Snakes.Add(Zertien, Zertien.Name)
+                    Dim newSnake As New Snake
+                    newSnake.Grow(iLength, shPlayground, sl, dWidth, Playground, PlaygroundShapeLibrary, Snakes)
+                    newSnake.Name = username
+                    Snakes.Add(newSnake, newSnake.Name)
                 End If
 
-                Dim Zarytz As Snake
-                Zarytz = Snakes.Item(username)
+                Dim userSnake As Snake
+                userSnake = Snakes.Item(username)
 
                 ' Left
                 If direction = "L" Then
-                    Zarytz.DoMove(-1, 0)
+                    userSnake.DoMove(-1, 0)
                     ' Right
                 ElseIf direction = "R" Then
-                    Zarytz.DoMove(1, 0)
+                    userSnake.DoMove(1, 0)
                     ' Down
                 ElseIf direction = "D" Then
-                    Zarytz.DoMove(0, 1)
+                    userSnake.DoMove(0, 1)
                     ' Up
                 ElseIf direction = "U" Then
-                    Zarytz.DoMove(0, -1)
+                    userSnake.DoMove(0, -1)
                 End If
             Next
         End If
