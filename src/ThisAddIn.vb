@@ -632,7 +632,7 @@ Partial Public NotInheritable Class ThisAddIn
                             Dim iMax As Integer = 1
                             Dim shLabel As Shape
                             Dim shValue As Shape
-                            Dim iBarHt As Integer
+                            Dim iBarWidth As Integer
                             Dim iTotal As Integer = 0
                             Dim iRowHt As Integer
                             Dim aData() As String
@@ -670,10 +670,10 @@ Partial Public NotInheritable Class ThisAddIn
                                     shLabel = Nothing
 
                                     'set the bar width based on the iMax
-                                    iBarHt = CInt((CInt(aData(1)) / iMax) * (lngWidth / 2))
+                                    iBarWidth = CInt((CInt(aData(1)) / iMax) * (lngWidth / 2))
 
                                     'position and draw the value bar
-                                    shValue = sl.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iStartX, iStartY, iBarHt, iRowHt)
+                                    shValue = sl.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, iStartX, iStartY, iBarWidth, iRowHt)
                                     shValue.Name = "pp_up_value_" & CStr(i)
                                     shValue.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
                                     shValue.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
@@ -700,13 +700,13 @@ Partial Public NotInheritable Class ThisAddIn
                             End If
                             ' Grouped so the whole list is scaled into the holder in one step,
                             ' below the top margin. This overrides the positions used above.
-                            Dim shRange As Shape = sl.Shapes.Range(aList.ToArray).Group
-                            shRange.Name = "pp_upvote"
+                            Dim shGroup As Shape = sl.Shapes.Range(aList.ToArray).Group
+                            shGroup.Name = "pp_upvote"
                             If shHolder IsNot Nothing Then
-                                shRange.Top = shHolder.Top + lngVMargin
-                                shRange.Left = shHolder.Left
-                                shRange.Width = shHolder.Width
-                                shRange.Height = lngHeight - lngVMargin * 2
+                                shGroup.Top = shHolder.Top + lngVMargin
+                                shGroup.Left = shHolder.Left
+                                shGroup.Width = shHolder.Width
+                                shGroup.Height = lngHeight - lngVMargin * 2
                             End If
 
                         End If
@@ -1050,8 +1050,8 @@ Partial Public NotInheritable Class ThisAddIn
         ' 220.
         Dim lngCTWidth As Integer = pptapp.ActivePresentation.PageSetup.SlideWidth - 50
         Dim lngCTHeight As Integer = 100
-        Dim lngCTTopx As Integer = pptapp.ActivePresentation.PageSetup.SlideWidth / 2 - lngCTWidth / 2
-        Dim lngCTTopy As Integer = pptapp.ActivePresentation.PageSetup.SlideHeight / 2 - lngCTHeight / 2
+        Dim lngCTLeft As Integer = pptapp.ActivePresentation.PageSetup.SlideWidth / 2 - lngCTWidth / 2
+        Dim lngCTTop As Integer = pptapp.ActivePresentation.PageSetup.SlideHeight / 2 - lngCTHeight / 2
         Try
 
             'check that for a blank slide - need to see if there is already a counter on the slide
@@ -1067,7 +1067,7 @@ Partial Public NotInheritable Class ThisAddIn
             Dim shCT As Microsoft.Office.Interop.PowerPoint.Shape
             'add a textbox, centre, font 24
 
-            shCT = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, lngCTTopx, lngCTTopy, lngCTWidth, lngCTHeight)
+            shCT = pptapp.ActiveWindow.Selection.SlideRange.Shapes.AddTextbox(MsoTextOrientation.msoTextOrientationHorizontal, lngCTLeft, lngCTTop, lngCTWidth, lngCTHeight)
             shCT.Name = "pp_livecomment"
             shCT.TextFrame.AutoSize = PpAutoSize.ppAutoSizeNone
             shCT.TextFrame.VerticalAnchor = MsoVerticalAnchor.msoAnchorMiddle
@@ -1145,8 +1145,8 @@ Partial Public NotInheritable Class ThisAddIn
         Dim sEncryptionKey As String
         sEncryptionKey = "YOUR-32-CHARACTER-ENCRYPTION-KEY"
 
-        Dim sPassPhrase As String
-        sPassPhrase = "YOUR-32-CHARACTER-INIT-VECTOR-IV"
+        Dim sInitVector As String
+        sInitVector = "YOUR-32-CHARACTER-INIT-VECTOR-IV"
 
         Dim Enc As New RijndaelManaged()
         Dim txt As String = prm_text_to_encrypt
@@ -1162,7 +1162,7 @@ Partial Public NotInheritable Class ThisAddIn
         Enc.BlockSize = 256
 
         Dim key As Byte() = ASCIIEncoding.ASCII.GetBytes(sEncryptionKey)
-        Dim vector As Byte() = ASCIIEncoding.ASCII.GetBytes(sPassPhrase)
+        Dim vector As Byte() = ASCIIEncoding.ASCII.GetBytes(sInitVector)
         Dim encryptor As ICryptoTransform = Enc.CreateEncryptor(key, vector)
         Dim encryptedStream As New MemoryStream()
         Dim csEncrypt As New CryptoStream(encryptedStream, encryptor, CryptoStreamMode.Write)
