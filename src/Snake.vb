@@ -14,8 +14,6 @@ Public Class Snake
     Private HeadColour As Integer
     Private FontColour As Integer
 
-    Private dBuffer As Double
-
     Private PlaygroundWidth As Integer
     Private PlaygroundHeight As Integer
 
